@@ -1,6 +1,12 @@
 Public Class ChannelSetting
     Inherits MainForm
 
+    ' Measure method, as the index of MeasureMethodArray in the method combo boxes.
+    Public Enum ADCMesureMethod
+        SingleEnded = 0
+        Differential = 1
+    End Enum
+
     ''' <summary>
     ''' Writes "Set &lt;index&gt;&lt;subindex&gt;&lt;extindex&gt; &lt;cmd&gt; &lt;value&gt;" plus CR
     ''' and returns the reply line, or "Err" if the port is closed, the reply lacks cmd, or a read

@@ -4,6 +4,8 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
     Public timer1start As Boolean = False
+    ' The connect button's caption at the last auto-reload tick.
+    Public BtnStatus As String = ""
     Public timer1counter As UInteger = 0
     Public index_max_num As Integer = 7
     Public subindex_max_num As Integer = 1
@@ -498,8 +500,8 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If ClockSynchroCheckBox.Checked = True Then
-            BaseDateTimePicker1.Text = DateTime.Today
-            BaseDateTimePicker2.Text = DateTime.Now
+            BaseDateTimePicker1.Value = DateTime.Today
+            BaseDateTimePicker2.Value = DateTime.Now
         Else
         End If
         ' timer1counter counts ticks only while timer1start is set and drops back to 0 as soon as

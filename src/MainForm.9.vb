@@ -4,8 +4,6 @@ Imports System.DirectoryServices
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public Const SerialTimeout As UInt32 = 1500
-
     Private Sub ReadAllParameterButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadAllParameterButton.Click
         ' The button stays disabled for the whole read sequence, so a second click cannot start
         ' overlapping port traffic. It is enabled again after both the success and the error
