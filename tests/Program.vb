@@ -1,0 +1,90 @@
+Imports System.Threading
+Imports E_LOGsetting
+
+' The forms of one program run on one thread; programs run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program as its own Main does (My.MyApplication with MainForm from OnCreateMainForm),
+''' on a thread of its own, and runs the test's steps on that thread. Each instance is a fresh
+''' program: the forms' default instances belong to the thread that made them.
+''' </summary>
+Public Class Program
+    Implements IDisposable
+
+    Public Main As MainForm
+    Private ReadOnly UiThread As Thread
+    Private Shared ReadOnly Lock As New Object
+
+    Public Sub New()
+        Dim ready As New ManualResetEventSlim
+        Dim failure As Exception = Nothing
+        UiThread = New Thread(Sub()
+                                  Try
+                                      Main = Global.E_LOGsetting.My.MyProject.Forms.MainForm
+                                      AddHandler Main.Shown, Sub() ready.Set()
+                                      Global.E_LOGsetting.My.MyApplication.Main(New String() {})
+                                  Catch ex As Exception
+                                      failure = ex
+                                      ready.Set()
+                                  End Try
+                              End Sub)
+        UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.IsBackground = True
+        UiThread.Start()
+        Assert.True(ready.Wait(120000), "MainForm did not open")
+        If failure IsNot Nothing Then Throw New Exception("Start failed", failure)
+    End Sub
+
+    ''' <summary>Runs a step on the program's thread and returns its value.</summary>
+    Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
+        Return CType(Main.Invoke(f), T)
+    End Function
+
+    Public Sub Ui(ByVal a As Action)
+        Main.Invoke(a)
+    End Sub
+
+    ''' <summary>
+    ''' Starts a step that shows message boxes, answers each with the next result and returns
+    ''' their texts once the step has ended.
+    ''' </summary>
+    Public Function Answer(ByVal a As Action, ParamArray results() As DialogResult) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim done As IAsyncResult = Main.BeginInvoke(a)
+        For Each result In results
+            Dim box As Form = WaitForForm(Function(f) f.GetType().Name = "MessageBoxForm")
+            texts.Add(MessageText(box))
+            box.Invoke(Sub() box.DialogResult = result)
+            Dim deadline = DateTime.Now.AddSeconds(10)
+            Do While box.Visible AndAlso DateTime.Now < deadline
+                Thread.Sleep(20)
+            Loop
+        Next
+        Main.EndInvoke(done)
+        Return texts
+    End Function
+
+    ''' <summary>Waits for an open form of this program's thread that fits.</summary>
+    Public Function WaitForForm(ByVal fits As Func(Of Form, Boolean), Optional ByVal seconds As Integer = 60) As Form
+        Dim deadline = DateTime.Now.AddSeconds(seconds)
+        Do
+            Dim found = Ui(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) Not f.InvokeRequired AndAlso f.Visible AndAlso fits(f)))
+            If found IsNot Nothing Then Return found
+            If DateTime.Now > deadline Then Throw New TimeoutException("No such form opened")
+            Thread.Sleep(50)
+        Loop
+    End Function
+
+    Private Shared Function MessageText(ByVal box As Form) As String
+        Dim field = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return CStr(field.GetValue(box))
+    End Function
+
+    ''' <summary>Closes the program, answering OK to "Close Aplication?".</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Main.IsDisposed OrElse Not Main.IsHandleCreated Then Return
+        Answer(Sub() Main.Close(), DialogResult.OK)
+        UiThread.Join(30000)
+    End Sub
+End Class
