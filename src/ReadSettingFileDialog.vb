@@ -409,7 +409,7 @@ Friend Class ReadSettingFileDialog
                 UseCom = 0
                 For CountNo = 1 To 2
                     Application.DoEvents()
-                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "UseComport", 1500)
+                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "UseCOM", 1500)
                     If Integer.Parse(recvstring) = 1 Then
                         UseCom = 1
                     Else
