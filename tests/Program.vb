@@ -81,9 +81,39 @@ Public Class Program
         Return CStr(field.GetValue(box))
     End Function
 
-    ''' <summary>Closes the program, answering OK to "Close Aplication?".</summary>
+    Public Const LoggerPort As String = "/dev/ttyACM0"
+
+    ''' <summary>Picks a port and presses Connect.</summary>
+    Public Sub Connect(Optional ByVal port As String = LoggerPort)
+        Ui(Sub()
+               Main.SerialPortComboBox.SelectedItem = port
+               Main.ComConnectButton.PerformClick()
+           End Sub)
+    End Sub
+
+    ''' <summary>Asks the logger for a value through the program's own ChannelSetting.</summary>
+    Public Function Send(ByVal index As Integer, ByVal subindex As Integer, ByVal extindex As Integer, ByVal cmd As String) As String
+        Return Ui(Function() Global.E_LOGsetting.My.MyProject.Forms.ChannelSetting.SendChannelSetting(index, subindex, extindex, cmd, 1500UI))
+    End Function
+
+    ''' <summary>Sets a value in the logger through the program's own ChannelSetting.</summary>
+    Public Function SetValue(ByVal index As Integer, ByVal subindex As Integer, ByVal extindex As Integer, ByVal cmd As String, ByVal value As String) As String
+        Return Ui(Function() Global.E_LOGsetting.My.MyProject.Forms.ChannelSetting.SetChannelSetting(index, subindex, extindex, cmd, value))
+    End Function
+
+    ''' <summary>Waits until a value read on the program's thread fits.</summary>
+    Public Sub WaitUntil(ByVal fits As Func(Of Boolean), Optional ByVal seconds As Integer = 60)
+        Dim deadline = DateTime.Now.AddSeconds(seconds)
+        Do Until Ui(fits)
+            If DateTime.Now > deadline Then Throw New TimeoutException("Condition not met")
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>Closes the program, answering OK to "Close Aplication?", and its port.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         If Main.IsDisposed OrElse Not Main.IsHandleCreated Then Return
+        Ui(Sub() If Main.USBSerialPort.IsOpen Then Main.USBSerialPort.Close())
         Answer(Sub() Main.Close(), DialogResult.OK)
         UiThread.Join(30000)
     End Sub

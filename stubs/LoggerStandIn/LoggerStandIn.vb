@@ -29,8 +29,7 @@ Module LoggerStandIn
     Dim Input As Stream
     Dim Output As Stream
 
-    Sub Main(ByVal args() As String)
-        If args.Length > 0 Then SerialNo = args(0)
+    Sub Main()
         Input = Console.OpenStandardInput()
         Output = Console.OpenStandardOutput()
         For n = 1 To 6
