@@ -101,6 +101,21 @@ Public Class Program
         Return Ui(Function() Global.E_LOGsetting.My.MyProject.Forms.ChannelSetting.SetChannelSetting(index, subindex, extindex, cmd, value))
     End Function
 
+    ''' <summary>Answers the open or save file dialog that a step shows with a file's path.</summary>
+    Public Sub AnswerFile(ByVal path As String)
+        Dim box As Form = WaitForForm(Function(w) w.GetType().Name = "DialogForm")
+        Ui(Sub()
+               box.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
+               box.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+           End Sub)
+    End Sub
+
+    ''' <summary>Starts a step that opens a dialog of the program and returns the dialog.</summary>
+    Public Function Open(Of T As Form)(ByVal a As Action) As T
+        Main.BeginInvoke(a)
+        Return DirectCast(WaitForForm(Function(w) TypeOf w Is T), T)
+    End Function
+
     ''' <summary>Waits until a value read on the program's thread fits.</summary>
     Public Sub WaitUntil(ByVal fits As Func(Of Boolean), Optional ByVal seconds As Integer = 60)
         Dim deadline = DateTime.Now.AddSeconds(seconds)

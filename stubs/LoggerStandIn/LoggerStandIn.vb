@@ -94,7 +94,10 @@ Module LoggerStandIn
                 Bootloader()
                 Return
             Case "FORMAT"
-                Values.Clear()
+                ' A new setting file under the name set: the settings go, the calibrations stay.
+                For Each key In Values.Keys.ToList()
+                    If Not (key.Contains("Cal") OrElse key.Contains("CAL") OrElse key.Contains("SYS") OrElse key.EndsWith("SetFName")) Then Values.Remove(key)
+                Next
             Case "WriteSerialNo"
                 SerialNo = value
             Case "RTCCTime"
