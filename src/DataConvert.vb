@@ -1065,8 +1065,8 @@ E0:
         Equation = Equation.Replace("PI", CStr(Math.PI))
         Dim result As Double
         Try
-            Dim scobjType As Type = Type.GetTypeFromProgID("MSScriptControl.ScriptControl")
-            Dim scobj As Object = Activator.CreateInstance(scobjType)
+            Dim scobj As Object = CreateObject("MSScriptControl.ScriptControl")
+            Dim scobjType As Type = scobj.GetType()
             scobjType.InvokeMember("Language", Reflection.BindingFlags.SetProperty, Nothing, scobj, New Object() {"vbscript"})
             Dim ret As Double = CDbl(scobjType.InvokeMember("Eval", Reflection.BindingFlags.InvokeMethod, Nothing, scobj, New Object() {Equation}))
             result = ret

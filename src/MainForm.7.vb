@@ -313,10 +313,10 @@ Partial Public Class MainForm
         '計算結果の表示
         Dim CalcResultStr As String
         CalcResultStr = DataConvert.CalcEquation(CalcEquationStr(index, subindex, extindex))
-        ' CalcEquation signals failure with the literal "Error", which also appears in the result
-        ' box. The message box shows only on the first failure in a row, because CalcCheckError
-        ' stays True until a successful evaluation clears it.
-        If CalcResultStr = "Error" Then
+        ' CalcEquation signals failure with "Error" and the message, which also appears in the
+        ' result box. The message box shows only on the first failure in a row, because
+        ' CalcCheckError stays True until a successful evaluation clears it.
+        If CalcResultStr.StartsWith("Error") Then
             If CalcCheckError(index, subindex, extindex) = False Then
                 Dim result As DialogResult
                 result = MessageBox.Show("Can't Execute Equation!", _
@@ -350,7 +350,7 @@ Partial Public Class MainForm
         '計算結果の表示
         Dim CalcResultStr As String
         CalcResultStr = DataConvert.CalcEquation(CalcEquationStr(index, subindex, extindex))
-        If CalcResultStr = "Error" Then
+        If CalcResultStr.StartsWith("Error") Then
             If CalcCheckError(index, subindex, extindex) = False Then
                 Dim result As DialogResult
                 result = MessageBox.Show("Can't Execute Equation!", _
