@@ -618,11 +618,11 @@ Public Class DataConvert
                                                 Case 10
                                                     'COM Length,Text encode
                                                     If adcindex = 0 Then
-                                                        COM1DatastringslengthNumericUpDown.Value = Integer.Parse(fieldtext)
+                                                        My.Forms.MainForm.COM1DatastringslengthNumericUpDown.Value = Integer.Parse(fieldtext)
                                                         com1datalength = Integer.Parse(fieldtext)
                                                         fieldtext = fieldtext + "," + My.Forms.MainForm.COM1TextEncofingComboBox.SelectedItem.ToString
                                                     Else
-                                                        COM2DatastringslengthNumericUpDown.Value = Integer.Parse(fieldtext)
+                                                        My.Forms.MainForm.COM2DatastringslengthNumericUpDown.Value = Integer.Parse(fieldtext)
                                                         com2datalength = Integer.Parse(fieldtext)
                                                         fieldtext = fieldtext + "," + My.Forms.MainForm.COM2TextEncofingComboBox.SelectedItem.ToString
                                                     End If

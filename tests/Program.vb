@@ -50,8 +50,12 @@ Public Class Program
     ''' their texts once the step has ended.
     ''' </summary>
     Public Function Answer(ByVal a As Action, ParamArray results() As DialogResult) As List(Of String)
+        Return AnswerBoxes(Main.BeginInvoke(a), results)
+    End Function
+
+    ''' <summary>Answers the message boxes of a step already started, as Answer does.</summary>
+    Public Function AnswerBoxes(ByVal done As IAsyncResult, ParamArray results() As DialogResult) As List(Of String)
         Dim texts As New List(Of String)
-        Dim done As IAsyncResult = Main.BeginInvoke(a)
         For Each result In results
             Dim box As Form = WaitForForm(Function(f) f.GetType().Name = "MessageBoxForm")
             texts.Add(MessageText(box))
