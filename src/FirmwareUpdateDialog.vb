@@ -271,8 +271,8 @@ Public Class FirmwareUpdateDialog
         FirmwareUpdateProgresseLabel.Text = ""
         SelectedHexFileMaskedTextBox.Text = ""
         ' E.g. "COM12" gives 12. Ports above 9 need the \\.\ device prefix when opened by name. A
-        ' port name not of the form COM plus digits throws here.
-        Offset = MainForm.USBSerialPort.PortName.Substring(3, Len(MainForm.USBSerialPort.PortName) - 3)
+        ' port name with no number after its first three characters, such as /dev/ttyACM0, gives 0.
+        Offset = Val(MainForm.USBSerialPort.PortName.Substring(3))
         If Offset > 9 Then
             PicBootS.CommPort = CStr("\\.\" & MainForm.USBSerialPort.PortName)
         Else

@@ -5,6 +5,7 @@ Public Class LoggerSettingTests
     <Fact>
     Public Sub SaveToLoggerAndBothThenAFreshProgramReadsItBack()
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "both.esf")
+        IO.File.Delete(file)
         Using p As New Program
             Dim f As MainForm = p.Main
             p.Connect()
