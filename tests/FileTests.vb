@@ -89,7 +89,7 @@ Public Class FileTests
     ''' <summary>Copies sample.emj (see data/) to the test folder; the CSV is written beside it.</summary>
     Private Shared Function Sample() As String
         Dim file = Path.Combine(Folder, "sample.emj")
-        IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "sample.emj"), file, True)
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(FileTests).Assembly.Location), "data", "sample.emj"), file, True)
         IO.File.Delete(Path.Combine(Folder, "sample_0.csv"))
         Return file
     End Function

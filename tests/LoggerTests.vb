@@ -94,6 +94,11 @@ Public Class LoggerTests
                      Assert.False(f.AutoReloadFlg)
                  End Sub)
             p.WaitUntil(Function() f.DispRefleshButton.Enabled)
+            ' Read Stop during Read Now ends the scan before the channels.
+            p.Ui(Sub() f.DispMeasuredVoltageMaskedTextBox(7, 0, 0).Text = "")
+            f.BeginInvoke(Sub() f.DispRefleshButton.PerformClick())
+            f.BeginInvoke(Sub() f.DispRefleshCancelButton.PerformClick())
+            p.Ui(Sub() Assert.Equal("", f.DispMeasuredVoltageMaskedTextBox(7, 0, 0).Text))
         End Using
     End Sub
 

@@ -129,11 +129,17 @@ Public Class Program
         Loop
     End Sub
 
-    ''' <summary>Closes the program, answering OK to "Close Aplication?", and its port.</summary>
+    ''' <summary>
+    ''' Closes the program, answering OK to "Close Aplication?", and its port. After a failed step
+    ''' that left a dialog open this gives up quietly, so that the step's own failure is reported.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         If Main.IsDisposed OrElse Not Main.IsHandleCreated Then Return
-        Ui(Sub() If Main.USBSerialPort.IsOpen Then Main.USBSerialPort.Close())
-        Answer(Sub() Main.Close(), DialogResult.OK)
-        UiThread.Join(30000)
+        Try
+            Ui(Sub() If Main.USBSerialPort.IsOpen Then Main.USBSerialPort.Close())
+            Answer(Sub() Main.Close(), DialogResult.OK)
+            UiThread.Join(30000)
+        Catch ex As TimeoutException
+        End Try
     End Sub
 End Class

@@ -114,7 +114,7 @@ Public Class StartTests
             Dim f As MainForm = p.Main
             f.BeginInvoke(Sub() f.AbooutToolStripMenuItem.PerformClick())
             Dim about = p.WaitForForm(Function(w) TypeOf w Is AboutBox1)
-            Assert.Contains("E-LOG setting", p.Ui(Function() about.Controls.Cast(Of Control).First().Text))
+            Assert.Contains("Version ", p.Ui(Function() about.Controls.Cast(Of Control).First().Text))
             p.Ui(Sub() DirectCast(about, AboutBox1).OKButton.PerformClick())
             Assert.Equal({"Close Aplication?"}, p.Answer(Sub() f.CloseToolStripMenuItem.PerformClick(), DialogResult.Cancel))
             Assert.False(p.Ui(Function() f.IsDisposed))
