@@ -4,8 +4,8 @@
 Public Class AboutBox1
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents InfoLabel As New Label
-    Friend WithEvents OKButton As New Button
+    Friend InfoLabel As New Label
+    Friend OKButton As New Button
 
     Public Sub New()
         Text = "About " & My.Application.Info.Title
@@ -24,9 +24,5 @@ Public Class AboutBox1
         AcceptButton = OKButton
         Controls.Add(InfoLabel)
         Controls.Add(OKButton)
-    End Sub
-
-    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
-        Me.Close()
     End Sub
 End Class
