@@ -213,7 +213,7 @@ Module LoggerStandIn
                         If a = &HFF0000 Then
                             reply.AddRange(New Byte() {DeviceId And &HFF, DeviceId >> 8, 0, 0})
                         Else
-                            reply.AddRange(Flash.Skip(a * 2).Take(4))
+                            reply.AddRange(New ArraySegment(Of Byte)(Flash, a * 2, 4))
                         End If
                     Next
                 Case 2
