@@ -94,10 +94,19 @@ Public Class LoggerTests
                      Assert.False(f.AutoReloadFlg)
                  End Sub)
             p.WaitUntil(Function() f.DispRefleshButton.Enabled)
-            ' Read Stop during Read Now ends the scan before the channels.
-            p.Ui(Sub() f.DispMeasuredVoltageMaskedTextBox(7, 0, 0).Text = "")
+            ' Stop can leave the cancel flag set, which the next Read Now clears; from a clear flag a
+            ' full Read Now fills the last channel, and Read Stop during Read Now ends the scan before it.
+            p.Ui(Sub()
+                     f.DispRefleshButton.PerformClick()
+                     Assert.False(f.ReadChCancelFlg)
+                     f.DispMeasuredVoltageMaskedTextBox(7, 0, 0).Text = ""
+                     f.DispRefleshButton.PerformClick()
+                     Assert.Equal("800.50", f.DispMeasuredVoltageMaskedTextBox(7, 0, 0).Text)
+                     f.DispMeasuredVoltageMaskedTextBox(7, 0, 0).Text = ""
+                 End Sub)
             f.BeginInvoke(Sub() f.DispRefleshButton.PerformClick())
             f.BeginInvoke(Sub() f.DispRefleshCancelButton.PerformClick())
+            p.WaitUntil(Function() f.DispRefleshButton.Enabled)
             p.Ui(Sub() Assert.Equal("", f.DispMeasuredVoltageMaskedTextBox(7, 0, 0).Text))
         End Using
     End Sub
