@@ -113,12 +113,12 @@ Public Class DataConvert
                         Try
                             My.Forms.MainForm.Update()
                             datareadcount = binaryread.Read(buf, 0, buf.Length)
-                            If datareadcount = 0 Or datareadcount <= 100 Then
+                            If datareadcount = 0 Then
                                 My.Forms.MainForm.MainFormProgressBar.Minimum = 0
                                 My.Forms.MainForm.MainFormProgressBar.Value = 0
                                 Exit While
                             End If
-                            For i As Integer = 0 To buf.Length - 1
+                            For i As Integer = 0 To datareadcount - 1
                                 If searchdataindex <= 167 Then
                                     'search "," and "Cr"
                                     If buf(i) = &H2C Or buf(i) = &HD Then
@@ -616,14 +616,14 @@ Public Class DataConvert
                                                         fieldtext = My.Forms.MainForm.COM2TransmissionIntervalNumericUpDown.Value.ToString + "msec"
                                                     End If
                                                 Case 10
-                                                    'COM Length,Text encode
+                                                    'COM Length,Text encode; only a port in use adds its text to a data line
                                                     If adcindex = 0 Then
                                                         My.Forms.MainForm.COM1DatastringslengthNumericUpDown.Value = Integer.Parse(fieldtext)
-                                                        com1datalength = Integer.Parse(fieldtext)
+                                                        If My.Forms.MainForm.UseCom1CheckBox.Checked Then com1datalength = Integer.Parse(fieldtext)
                                                         fieldtext = fieldtext + "," + My.Forms.MainForm.COM1TextEncofingComboBox.SelectedItem.ToString
                                                     Else
                                                         My.Forms.MainForm.COM2DatastringslengthNumericUpDown.Value = Integer.Parse(fieldtext)
-                                                        com2datalength = Integer.Parse(fieldtext)
+                                                        If My.Forms.MainForm.UseCom2CheckBox.Checked Then com2datalength = Integer.Parse(fieldtext)
                                                         fieldtext = fieldtext + "," + My.Forms.MainForm.COM2TextEncofingComboBox.SelectedItem.ToString
                                                     End If
                                             End Select
@@ -743,7 +743,7 @@ Public Class DataConvert
                                     End If
                                 Else
                                     'Measured data line
-                                    If positionflag = True And measureddataline <= buf.Length - i And numbercontainerfourth >= numbercontainerzero Then
+                                    If positionflag = True And measureddataline <= datareadcount - i And numbercontainerfourth >= numbercontainerzero Then
                                         positionflag = False
                                         ' Get measurement number
                                         For mln As Integer = 0 To 3
@@ -865,7 +865,7 @@ Public Class DataConvert
 
                                                 If My.Forms.MainForm.UseCom1CheckBox.Checked = True Then
                                                     ' COM1 text data
-                                                    Dim comdata1(com1datalength) As Byte
+                                                    Dim comdata1(com1datalength - 1) As Byte
 
                                                     For textposition As Integer = 0 To com1datalength - 1
                                                         comdata1(textposition) = buf(i + textposition)
@@ -898,7 +898,7 @@ Public Class DataConvert
 
                                                 If My.Forms.MainForm.UseCom2CheckBox.Checked = True Then
                                                     ' COM2 text data
-                                                    Dim comdata2(com2datalength) As Byte
+                                                    Dim comdata2(com2datalength - 1) As Byte
 
                                                     For textposition As Integer = 0 To com2datalength - 1
                                                         comdata2(textposition) = buf(i + textposition)
@@ -949,10 +949,11 @@ Public Class DataConvert
 
                                                     outputfilebuffer = outputfilebuffer + vbCrLf
                                                     MainDataStreamW.Write(outputfilebuffer)
+                                                    searchdataindex = searchdataindex + 1
                                                     datcount = 0
                                                     lineendposition = i
                                                     If endpositionmissing = True Then
-                                                        If (buf.Length - i) > 4 Then
+                                                        If (datareadcount - i) > 4 Then
                                                             Dim numbercontainerthird As UInt32
                                                             For lnz As Integer = 0 To 3
                                                                 valuecontainer4byte(lnz) = buf(i + 1 + lnz)
@@ -989,7 +990,7 @@ Public Class DataConvert
                                     Else
                                         'Move back to the last line end position
                                         If lineendposition <> 0 Then
-                                            binaryread.Position = binaryread.Position - (buf.Length - lineendposition - 1)
+                                            binaryread.Position = binaryread.Position - (datareadcount - lineendposition - 1)
                                         End If
                                         auex = 0
                                         datcount = 0
@@ -1026,7 +1027,6 @@ Public Class DataConvert
                             Return -1
                         End Try
 
-E0:
                     End While
 
                     My.Forms.MainForm.StatusToolStripStatusLabel.Text = "Conversion Done"
@@ -1058,6 +1058,7 @@ E0:
                 My.Forms.MainForm.StatusToolStripStatusLabel.Text = "Conversion aborted"
             End Try
         End If
+E0:
         Return 1
     End Function
 

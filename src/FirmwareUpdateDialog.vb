@@ -471,7 +471,7 @@ Public Class FirmwareUpdateDialog
 errorgoto:
         Err.Clear()
         ValidateHEXFile = -6 'Can't Read File
-        MyTxtFile.Close()
+        If MyTxtFile IsNot Nothing Then MyTxtFile.Close()
         Exit Function
     End Function
     '
@@ -545,7 +545,9 @@ errorgoto:
             Next I
             '    For QuickSort
             Dim SortHex(ArrayLineCnt - 1) As HEXDATA
+            Array.Copy(HexFile, SortHex, ArrayLineCnt)
             QuickSortHex(SortHex, LBound(SortHex), UBound(SortHex))
+            Array.Copy(SortHex, HexFile, ArrayLineCnt)
             'Create binary program data
             Dim RowData(255) As Byte
             ' Blank row image: three FF bytes then 00 in each 4-byte group. The fourth byte of
@@ -560,7 +562,7 @@ errorgoto:
             Next
             Dim DataIndex As Integer
             I = 0
-            RowStartAddr = HexFile(1).address And ROW_START_MASK
+            RowStartAddr = HexFile(0).address And ROW_START_MASK
             NoBlankRow = True
             Do Until I >= UBound(HexFile) + 1
                 Application.DoEvents()
@@ -867,6 +869,8 @@ errorgoto:
                 TotalCnt = WritePIC(PicBootS.PortHandle, MyPic, TxPacket(0))
                 If TotalCnt < 0 Then
                     WriteRangeDevMem = TotalCnt
+                    MyTxtFile.Close()
+                    File.Delete(My.Computer.FileSystem.CurrentDirectory & ".\" & InFile)
                     Exit Function
                 End If
                 'Do the verification
@@ -880,6 +884,8 @@ errorgoto:
                         stat = False
                     Else
                         WriteRangeDevMem = TotalCnt
+                        MyTxtFile.Close()
+                        File.Delete(My.Computer.FileSystem.CurrentDirectory & ".\" & InFile)
                         Exit Function
                     End If
                 Else
@@ -887,7 +893,7 @@ errorgoto:
                 End If
                 ByteIndex = 0
             End If
-            FirmwareUpdateProgresseBar.Value = MyPic.BootAddr
+            FirmwareUpdateProgresseBar.Value = Math.Min(MyPic.BootAddr, FirmwareUpdateProgresseBar.Maximum)
         Loop
         ' A verify mismatch outranks both abort and success.
         If stat = False Then
@@ -928,6 +934,7 @@ errorgoto:
         Address = picV.BootAddr
         If stat < 0 Then
             VerifyWrite = stat
+            ErrorLog.Close()
             Exit Function
         End If
         VerifyFlag = True

@@ -29,8 +29,7 @@ Friend Class ReadSettingFileDialog
     End Sub
 
     ''' <summary>
-    ''' ReadSettingFile has no Try, so a malformed file throws out of this handler. The buttons are
-    ''' then left disabled and the dialog stays open.
+    ''' ReadSettingFile reports a malformed file itself, so the buttons are always given back.
     ''' </summary>
     Private Sub ReadSettingFileFromPCButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadSettingFileFromPCButton.Click
 
@@ -213,10 +212,8 @@ Friend Class ReadSettingFileDialog
                             recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "VolRange", 1500)
                             If (recvstring.Contains("Err") = False) Then
                                 buffint4 = Integer.Parse(recvstring)
-                                ' The conversion uses the method currently selected on the form.
-                                ' At this point that is the default index 1 from the reset pass,
-                                ' not the method buffered above.
-                                buffint4 = ChannelSetting.ConvertVolRangeIndex(MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex, buffint4, "Send")
+                                ' The conversion uses the method just read and buffered above.
+                                buffint4 = ChannelSetting.ConvertVolRangeIndex(ADCMesurementMethodBuff(ChannelNo, subChannel, subsubChannel), buffint4, "Send")
                                 ADCInputRangeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(CStr(buffint4))
                             End If
 
@@ -541,273 +538,278 @@ Friend Class ReadSettingFileDialog
 
             ' The file is read as Shift_JIS. Names written in another encoding come in garbled.
             Dim sr As New System.IO.StreamReader(dialog.FileName, System.Text.Encoding.GetEncoding("shift_jis"))
-            For ChannelNo = 0 To MainForm.index_max_num
-                For subChannel = 0 To MainForm.subindex_max_num
-                    For subsubChannel = 0 To MainForm.extindex_max_num
-                        ' Controls on a tab page that has never been shown are not created yet, so
-                        ' they are skipped.
-                        If (MainForm.CalcParametersNamelabel(ChannelNo, subChannel, subsubChannel).Created) Then
-                            MainForm.CalcParametersNamelabel(ChannelNo, subChannel, subsubChannel).Text = ""
-                        End If
-                        If (MainForm.CalcEquationTextBox(ChannelNo, subChannel, subsubChannel).Created) Then
-                            MainForm.CalcEquationTextBox(ChannelNo, subChannel, subsubChannel).Text = ""
-                        End If
-                    Next
-                Next subChannel
-            Next ChannelNo
-
-            While (sr.Peek() <> -1)
-                Databuffer = Split(sr.ReadLine(), ",")
-
-                ' A wrong first or second line stops reading. The interval then stays at index 0
-                ' and nothing else is loaded.
-                If (LineCounter = 1) Then
-                    If (Databuffer(0) = "SettingFileName") Then
-                        MainForm.SettingFileNameTextBox.Text = RTrim(Databuffer(1))
-                    Else
-                        Exit While
-                    End If
-                End If
-                If (LineCounter = 2) Then
-                    If (Databuffer(0) = "StationName") Then
-                        MainForm.StationNameTextBox.Text = RTrim(Databuffer(1))
-                    Else
-                        Exit While
-                    End If
-                End If
-                If (LineCounter = 3) Then
-                    ' The text is compared as a string, so "32" maps to index 0 but " 32" or "032"
-                    ' goes through Integer.Parse as a plain index.
-                    If Databuffer(1) = "32" Then
-                        ADCIntervalIndex = 0
-                    Else
-                        ADCIntervalIndex = Integer.Parse(Databuffer(1))
-                    End If
-                End If
-                If (LineCounter = 4) Then
-                    ' Same 0 to 3 code as the logger path: bit 1 = PCB temperature, bit 2 =
-                    ' battery voltage.
-                    If Integer.Parse(Databuffer(1)) = 0 Then
-                        MainForm.LogPCBTemperatureCheckBox.Checked = False
-                        MainForm.LogBatteryVoltageCheckBox.Checked = False
-                    ElseIf Integer.Parse(Databuffer(1)) = 1 Then
-                        MainForm.LogPCBTemperatureCheckBox.Checked = True
-                        MainForm.LogBatteryVoltageCheckBox.Checked = False
-                    ElseIf Integer.Parse(Databuffer(1)) = 2 Then
-                        MainForm.LogPCBTemperatureCheckBox.Checked = False
-                        MainForm.LogBatteryVoltageCheckBox.Checked = True
-                    ElseIf Integer.Parse(Databuffer(1)) = 3 Then
-                        MainForm.LogPCBTemperatureCheckBox.Checked = True
-                        MainForm.LogBatteryVoltageCheckBox.Checked = True
-                    End If
-                End If
-                ' Split always yields at least one element, so Databuffer(0) exists. A line with
-                ' fewer fields throws at the first missing index.
-                If (LineCounter >= 7) And (Databuffer(0).Contains("CH")) Then
-                    ' The indices are single characters at positions 2, 4 and 6. A tag like
-                    ' "CH3_2_1" gives ChannelNo 2, subChannel 1, subsubChannel 1. Only one-digit
-                    ' indices fit.
-                    ChannelNo = Integer.Parse(Databuffer(0).Substring(2, 1)) - 1
-                    subChannel = Integer.Parse(Databuffer(0).Substring(4, 1)) - 1
-                    subsubChannel = Integer.Parse(Databuffer(0).Substring(6, 1))
-
-                    If subsubChannel = 0 Then
-                        ' Option Strict Off converts the field with VB's string-to-Boolean rules.
-                        ' Text that is neither a Boolean nor a number throws.
-                        MUXChBuff(ChannelNo, subChannel) = Databuffer(1)
-                    End If
-                    ' Field order: 1 MUX, 2 active, 3 name, 4 type, 5 method, 6 range, 8 voltage,
-                    ' 9 preheat. Field 7 is not read.
-                    ADCMesurementMethodBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(5))
-                    ADCActivateBuff(ChannelNo, subChannel, subsubChannel) = Databuffer(2)
-                    ADCSensorNameBuff(ChannelNo, subChannel, subsubChannel) = RTrim(Databuffer(3))
-                    ADCInputRangeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(6))
-                    ADCSensorTypeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(4))
-                    ADCSensorVoltageBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(8))
-                    ADCPreheatTimeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(9))
-                End If
-                ' The PulseCounter1 line triggers applying the buffered channel data. All CH lines
-                ' must come before it in the file, and any CH line after it is buffered but never
-                ' shown.
-                If (Databuffer(0).Contains("PulseCounter1")) Then
-                    '------------------------------------------------------------
-                    For ChannelNo = 0 To MainForm.index_max_num
-                        For subChannel = 0 To MainForm.subindex_max_num
-                            MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = False
-
-                            If MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, 0).SelectedIndex = ChannelSetting.ADCMesureMethod.SingleEnded And subChannel Then
-                                MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = False
+            Try
+                For ChannelNo = 0 To MainForm.index_max_num
+                    For subChannel = 0 To MainForm.subindex_max_num
+                        For subsubChannel = 0 To MainForm.extindex_max_num
+                            ' Controls on a tab page that has never been shown are not created yet, so
+                            ' they are skipped.
+                            If (MainForm.CalcParametersNamelabel(ChannelNo, subChannel, subsubChannel).Created) Then
+                                MainForm.CalcParametersNamelabel(ChannelNo, subChannel, subsubChannel).Text = ""
                             End If
+                            If (MainForm.CalcEquationTextBox(ChannelNo, subChannel, subsubChannel).Created) Then
+                                MainForm.CalcEquationTextBox(ChannelNo, subChannel, subsubChannel).Text = ""
+                            End If
+                        Next
+                    Next subChannel
+                Next ChannelNo
 
-                            For subsubChannel = 0 To MainForm.extindex_max_num
-                                MainForm.ADCActivationCheckBox(ChannelNo, subChannel, subsubChannel).Checked = False
-                                If (subsubChannel = 0) Then
-                                    MainForm.ADCSensorNameTextBox(ChannelNo, subChannel, subsubChannel).Text = "Sensor" & ChannelNo * 2 + subChannel + 1
-                                Else
-                                    MainForm.ADCSensorNameTextBox(ChannelNo, subChannel, subsubChannel).Text = "Sensor" & ChannelNo + 1 & subChannel & subsubChannel
+                While (sr.Peek() <> -1)
+                    Databuffer = Split(sr.ReadLine(), ",")
+
+                    ' A wrong first or second line stops reading. The interval then stays at index 0
+                    ' and nothing else is loaded.
+                    If (LineCounter = 1) Then
+                        If (Databuffer(0) = "SettingFileName") Then
+                            MainForm.SettingFileNameTextBox.Text = RTrim(Databuffer(1))
+                        Else
+                            Exit While
+                        End If
+                    End If
+                    If (LineCounter = 2) Then
+                        If (Databuffer(0) = "StationName") Then
+                            MainForm.StationNameTextBox.Text = RTrim(Databuffer(1))
+                        Else
+                            Exit While
+                        End If
+                    End If
+                    If (LineCounter = 3) Then
+                        ' The text is compared as a string, so "32" maps to index 0 but " 32" or "032"
+                        ' goes through Integer.Parse as a plain index.
+                        If Databuffer(1) = "32" Then
+                            ADCIntervalIndex = 0
+                        Else
+                            ADCIntervalIndex = Integer.Parse(Databuffer(1))
+                        End If
+                    End If
+                    If (LineCounter = 4) Then
+                        ' Same 0 to 3 code as the logger path: bit 1 = PCB temperature, bit 2 =
+                        ' battery voltage.
+                        If Integer.Parse(Databuffer(1)) = 0 Then
+                            MainForm.LogPCBTemperatureCheckBox.Checked = False
+                            MainForm.LogBatteryVoltageCheckBox.Checked = False
+                        ElseIf Integer.Parse(Databuffer(1)) = 1 Then
+                            MainForm.LogPCBTemperatureCheckBox.Checked = True
+                            MainForm.LogBatteryVoltageCheckBox.Checked = False
+                        ElseIf Integer.Parse(Databuffer(1)) = 2 Then
+                            MainForm.LogPCBTemperatureCheckBox.Checked = False
+                            MainForm.LogBatteryVoltageCheckBox.Checked = True
+                        ElseIf Integer.Parse(Databuffer(1)) = 3 Then
+                            MainForm.LogPCBTemperatureCheckBox.Checked = True
+                            MainForm.LogBatteryVoltageCheckBox.Checked = True
+                        End If
+                    End If
+                    ' Split always yields at least one element, so Databuffer(0) exists. A line with
+                    ' fewer fields throws at the first missing index.
+                    If (LineCounter >= 7) And (Databuffer(0).Contains("CH")) Then
+                        ' The indices are single characters at positions 2, 4 and 6. A tag like
+                        ' "CH3_2_1" gives ChannelNo 2, subChannel 1, subsubChannel 1. Only one-digit
+                        ' indices fit.
+                        ChannelNo = Integer.Parse(Databuffer(0).Substring(2, 1)) - 1
+                        subChannel = Integer.Parse(Databuffer(0).Substring(4, 1)) - 1
+                        subsubChannel = Integer.Parse(Databuffer(0).Substring(6, 1))
+
+                        If subsubChannel = 0 Then
+                            ' Option Strict Off converts the field with VB's string-to-Boolean rules.
+                            ' Text that is neither a Boolean nor a number throws.
+                            MUXChBuff(ChannelNo, subChannel) = Databuffer(1)
+                        End If
+                        ' Field order: 1 MUX, 2 active, 3 name, 4 type, 5 method, 6 range, 8 voltage,
+                        ' 9 preheat. Field 7 is not read.
+                        ADCMesurementMethodBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(5))
+                        ADCActivateBuff(ChannelNo, subChannel, subsubChannel) = Databuffer(2)
+                        ADCSensorNameBuff(ChannelNo, subChannel, subsubChannel) = RTrim(Databuffer(3))
+                        ADCInputRangeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(6))
+                        ADCSensorTypeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(4))
+                        ADCSensorVoltageBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(8))
+                        ADCPreheatTimeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(Databuffer(9))
+                    End If
+                    ' The PulseCounter1 line triggers applying the buffered channel data. All CH lines
+                    ' must come before it in the file, and any CH line after it is buffered but never
+                    ' shown.
+                    If (Databuffer(0).Contains("PulseCounter1")) Then
+                        '------------------------------------------------------------
+                        For ChannelNo = 0 To MainForm.index_max_num
+                            For subChannel = 0 To MainForm.subindex_max_num
+                                MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = False
+
+                                If MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, 0).SelectedIndex = ChannelSetting.ADCMesureMethod.SingleEnded And subChannel Then
+                                    MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = False
                                 End If
-                                MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 1
-                                MainForm.ADCSensorTypeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 0
-                                MainForm.ADCInputRangeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 2
-                                MainForm.ADCSensorVoltageComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 0
-                                MainForm.ADCPreheatTimeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 0
+
+                                For subsubChannel = 0 To MainForm.extindex_max_num
+                                    MainForm.ADCActivationCheckBox(ChannelNo, subChannel, subsubChannel).Checked = False
+                                    If (subsubChannel = 0) Then
+                                        MainForm.ADCSensorNameTextBox(ChannelNo, subChannel, subsubChannel).Text = "Sensor" & ChannelNo * 2 + subChannel + 1
+                                    Else
+                                        MainForm.ADCSensorNameTextBox(ChannelNo, subChannel, subsubChannel).Text = "Sensor" & ChannelNo + 1 & subChannel & subsubChannel
+                                    End If
+                                    MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 1
+                                    MainForm.ADCSensorTypeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 0
+                                    MainForm.ADCInputRangeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 2
+                                    MainForm.ADCSensorVoltageComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 0
+                                    MainForm.ADCPreheatTimeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = 0
+                                Next
                             Next
                         Next
-                    Next
-                    ' Same MUX rules as the logger path, except that a MUX-off slot leaves its box
-                    ' at the False set just above.
-                    For ChannelNo = 0 To MainForm.index_max_num
-                        For subChannel = 0 To MainForm.subindex_max_num
-                            MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, 0).SelectedIndex = ADCMesurementMethodBuff(ChannelNo, subChannel, 0)
-                            MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, 0).Refresh()
+                        ' Same MUX rules as the logger path, except that a MUX-off slot leaves its box
+                        ' at the False set just above.
+                        For ChannelNo = 0 To MainForm.index_max_num
+                            For subChannel = 0 To MainForm.subindex_max_num
+                                MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, 0).SelectedIndex = ADCMesurementMethodBuff(ChannelNo, subChannel, 0)
+                                MainForm.ADCMeasureMethodComboBox(ChannelNo, subChannel, 0).Refresh()
 
 
-                            If MUXChBuff(ChannelNo, subChannel) = True Then
-                                If ADCMesurementMethodBuff(ChannelNo, subChannel, 0) = ChannelSetting.ADCMesureMethod.SingleEnded Then
-                                    If subChannel = 0 Then
-                                        MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = MUXChBuff(ChannelNo, subChannel)
-                                        MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Refresh()
-                                        If MUXChBuff(ChannelNo, subChannel + 1) Then
-                                            MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel + 1).Checked = MUXChBuff(ChannelNo, subChannel + 1)
-                                            MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel + 1).Refresh()
+                                If MUXChBuff(ChannelNo, subChannel) = True Then
+                                    If ADCMesurementMethodBuff(ChannelNo, subChannel, 0) = ChannelSetting.ADCMesureMethod.SingleEnded Then
+                                        If subChannel = 0 Then
+                                            MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = MUXChBuff(ChannelNo, subChannel)
+                                            MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Refresh()
+                                            If MUXChBuff(ChannelNo, subChannel + 1) Then
+                                                MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel + 1).Checked = MUXChBuff(ChannelNo, subChannel + 1)
+                                                MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel + 1).Refresh()
+                                            End If
+                                        End If
+                                    Else
+                                        If subChannel = 0 Then
+                                            MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = MUXChBuff(ChannelNo, subChannel)
+                                            MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Refresh()
                                         End If
                                     End If
-                                Else
-                                    If subChannel = 0 Then
-                                        MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = MUXChBuff(ChannelNo, subChannel)
-                                        MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Refresh()
-                                    End If
                                 End If
+                                For subsubChannel = 0 To MainForm.extindex_max_num
+                                    'Sensor Name
+                                    MainForm.ADCSensorNameTextBox(ChannelNo, subChannel, subsubChannel).Text = ADCSensorNameBuff(ChannelNo, subChannel, subsubChannel)
+                                    MainForm.ADCSensorNameTextBox(ChannelNo, subChannel, subsubChannel).Refresh()
+                                    'Input Range
+                                    MainForm.ADCInputRangeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = ADCInputRangeBuff(ChannelNo, subChannel, subsubChannel)
+                                    MainForm.ADCInputRangeComboBox(ChannelNo, subChannel, subsubChannel).Refresh()
+
+                                    'Sensor Type 
+                                    MainForm.ADCSensorTypeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = ADCSensorTypeBuff(ChannelNo, subChannel, subsubChannel)
+                                    MainForm.ADCSensorTypeComboBox(ChannelNo, subChannel, subsubChannel).Refresh()
+
+                                    'Sensor Voltage
+                                    MainForm.ADCSensorVoltageComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = ADCSensorVoltageBuff(ChannelNo, subChannel, subsubChannel)
+                                    MainForm.ADCSensorVoltageComboBox(ChannelNo, subChannel, subsubChannel).Refresh()
+
+                                    'Preheat Time
+                                    MainForm.ADCPreheatTimeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = ADCPreheatTimeBuff(ChannelNo, subChannel, subsubChannel)
+                                    MainForm.ADCPreheatTimeComboBox(ChannelNo, subChannel, subsubChannel).Refresh()
+
+                                    'Activation
+                                    MainForm.ADCActivationCheckBox(ChannelNo, subChannel, subsubChannel).Checked = ADCActivateBuff(ChannelNo, subChannel, subsubChannel)
+                                    MainForm.ADCActivationCheckBox(ChannelNo, subChannel, subsubChannel).Refresh()
+
+                                    MainForm.ADChNumLabels(ChannelNo, subChannel, subsubChannel).Refresh()
+                                Next subsubChannel
+                            Next subChannel
+                        Next ChannelNo
+                    End If
+
+                    ' The PulseCounter1 line is handled a second time here for its own counter fields.
+                    If (Databuffer(0).Contains("PulseCounter1")) Then
+                        MainForm.Counter1CheckBox.Checked = Databuffer(1)
+                        MainForm.PulseCounter1NameTextBox.Text = Databuffer(2)
+                        ' The Double converts to Decimal for Value. A number outside the control's
+                        ' Minimum/Maximum throws.
+                        MainForm.Counter1MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
+                    End If
+                    If (Databuffer(0).Contains("PulseCounter2")) Then
+                        MainForm.Counter2CheckBox.Checked = Databuffer(1)
+                        MainForm.PulseCounter2NameTextBox.Text = Databuffer(2)
+                        MainForm.Counter2MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
+                    End If
+                    If (Databuffer(0).Contains("PulseCounter3")) Then
+                        MainForm.Counter3CheckBox.Checked = Databuffer(1)
+                        MainForm.PulseCounter3NameTextBox.Text = Databuffer(2)
+                        MainForm.Counter3MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
+                    End If
+                    If (Databuffer(0).Contains("PulseCounter4")) Then
+                        MainForm.Counter4CheckBox.Checked = Databuffer(1)
+                        MainForm.PulseCounter4NameTextBox.Text = Databuffer(2)
+                        MainForm.Counter4MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
+                    End If
+                    If (Databuffer(0).Contains("ZeroCrossCounter1")) Then
+                        MainForm.ZeroCrossCh1CheckBox.Checked = Databuffer(1)
+                        MainForm.ZeroCrossCounter1NameTextBox.Text = Databuffer(2)
+                        MainForm.ZeroCrossCounter1MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
+                    End If
+                    If (Databuffer(0).Contains("ZeroCrossCounter2")) Then
+                        MainForm.ZeroCrossCh2CheckBox.Checked = Databuffer(1)
+                        MainForm.ZeroCrossCounter2NameTextBox.Text = Databuffer(2)
+                        MainForm.ZeroCrossCounter2MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
+                    End If
+
+                    If (Databuffer(0).Contains("COMPort1")) Then
+                        MainForm.UseCom1CheckBox.Checked = Databuffer(1)
+                        MainForm.COM1SensornameTextBox.Text = Databuffer(2)
+                        MainForm.COM1BaudrateComboBox.SelectedIndex = Integer.Parse(Databuffer(3))
+                        MainForm.COM1ParityComboBox.SelectedIndex = Integer.Parse(Databuffer(4))
+                        MainForm.COM1StopbitComboBox.SelectedIndex = Integer.Parse(Databuffer(5))
+                        MainForm.COM1ControlComboBox.SelectedIndex = Integer.Parse(Databuffer(6))
+                        ' The file holds the interval value itself, while the logger path multiplies
+                        ' its field by 50.
+                        MainForm.COM_12VPreheatTimeComboBox.SelectedIndex = UInteger.Parse(Databuffer(7))
+                        MainForm.COM1TransmissionIntervalNumericUpDown.Value = UInteger.Parse(Databuffer(8))
+                        MainForm.COM1DatastringslengthNumericUpDown.Value = Integer.Parse(Databuffer(9))
+                        MainForm.COM1TextEncofingComboBox.SelectedIndex = Integer.Parse(Databuffer(10))
+                    End If
+                    If (Databuffer(0).Contains("COMPort2")) Then
+                        MainForm.UseCom2CheckBox.Checked = Databuffer(1)
+                        MainForm.COM2SensornameTextBox.Text = Databuffer(2)
+                        MainForm.COM2BaudrateComboBox.SelectedIndex = Integer.Parse(Databuffer(3))
+                        MainForm.COM2ParityComboBox.SelectedIndex = Integer.Parse(Databuffer(4))
+                        MainForm.COM2StopbitComboBox.SelectedIndex = Integer.Parse(Databuffer(5))
+                        MainForm.COM2ControlComboBox.SelectedIndex = Integer.Parse(Databuffer(6))
+                        MainForm.COM_12VPreheatTimeComboBox.SelectedIndex = UInteger.Parse(Databuffer(7))
+                        MainForm.COM2TransmissionIntervalNumericUpDown.Value = UInteger.Parse(Databuffer(8))
+                        MainForm.COM2DatastringslengthNumericUpDown.Value = Integer.Parse(Databuffer(9))
+                        MainForm.COM2TextEncofingComboBox.SelectedIndex = Integer.Parse(Databuffer(10))
+                    End If
+                    ' "Equation1_2_0" gives ChannelNo 0, subChannel 1, subsubChannel 0, with digits at
+                    ' positions 8, 10 and 12. Once any Equation line has been seen, a later
+                    ' non-equation line no longer clears the formula checkbox.
+                    If (LineCounter >= 159) Then
+                        If (Databuffer(0).Contains("Equation")) Then
+                            MathEQbuff = True
+                            MainForm.UseCalculationFormulaCheckBox.Checked = True
+                            ChannelNo = Integer.Parse(Databuffer(0).Substring(8, 1)) - 1
+                            subChannel = Integer.Parse(Databuffer(0).Substring(10, 1)) - 1
+                            subsubChannel = Integer.Parse(Databuffer(0).Substring(12, 1))
+                            MainForm.CalcParametersNamelabel(ChannelNo, subChannel, subsubChannel).Text = Databuffer(1)
+                            MainForm.CalcEquationTextBox(ChannelNo, subChannel, subsubChannel).Text = Databuffer(2)
+                        Else
+                            If Not MathEQbuff Then
+                                MainForm.UseCalculationFormulaCheckBox.Checked = False
                             End If
-                            For subsubChannel = 0 To MainForm.extindex_max_num
-                                'Sensor Name
-                                MainForm.ADCSensorNameTextBox(ChannelNo, subChannel, subsubChannel).Text = ADCSensorNameBuff(ChannelNo, subChannel, subsubChannel)
-                                MainForm.ADCSensorNameTextBox(ChannelNo, subChannel, subsubChannel).Refresh()
-                                'Input Range
-                                MainForm.ADCInputRangeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = ADCInputRangeBuff(ChannelNo, subChannel, subsubChannel)
-                                MainForm.ADCInputRangeComboBox(ChannelNo, subChannel, subsubChannel).Refresh()
-
-                                'Sensor Type 
-                                MainForm.ADCSensorTypeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = ADCSensorTypeBuff(ChannelNo, subChannel, subsubChannel)
-                                MainForm.ADCSensorTypeComboBox(ChannelNo, subChannel, subsubChannel).Refresh()
-
-                                'Sensor Voltage
-                                MainForm.ADCSensorVoltageComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = ADCSensorVoltageBuff(ChannelNo, subChannel, subsubChannel)
-                                MainForm.ADCSensorVoltageComboBox(ChannelNo, subChannel, subsubChannel).Refresh()
-
-                                'Preheat Time
-                                MainForm.ADCPreheatTimeComboBox(ChannelNo, subChannel, subsubChannel).SelectedIndex = ADCPreheatTimeBuff(ChannelNo, subChannel, subsubChannel)
-                                MainForm.ADCPreheatTimeComboBox(ChannelNo, subChannel, subsubChannel).Refresh()
-
-                                'Activation
-                                MainForm.ADCActivationCheckBox(ChannelNo, subChannel, subsubChannel).Checked = ADCActivateBuff(ChannelNo, subChannel, subsubChannel)
-                                MainForm.ADCActivationCheckBox(ChannelNo, subChannel, subsubChannel).Refresh()
-
-                                MainForm.ADChNumLabels(ChannelNo, subChannel, subsubChannel).Refresh()
-                            Next subsubChannel
-                        Next subChannel
-                    Next ChannelNo
-                End If
-
-                ' The PulseCounter1 line is handled a second time here for its own counter fields.
-                If (Databuffer(0).Contains("PulseCounter1")) Then
-                    MainForm.Counter1CheckBox.Checked = Databuffer(1)
-                    MainForm.PulseCounter1NameTextBox.Text = Databuffer(2)
-                    ' The Double converts to Decimal for Value. A number outside the control's
-                    ' Minimum/Maximum throws.
-                    MainForm.Counter1MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
-                End If
-                If (Databuffer(0).Contains("PulseCounter2")) Then
-                    MainForm.Counter2CheckBox.Checked = Databuffer(1)
-                    MainForm.PulseCounter2NameTextBox.Text = Databuffer(2)
-                    MainForm.Counter2MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
-                End If
-                If (Databuffer(0).Contains("PulseCounter3")) Then
-                    MainForm.Counter3CheckBox.Checked = Databuffer(1)
-                    MainForm.PulseCounter3NameTextBox.Text = Databuffer(2)
-                    MainForm.Counter3MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
-                End If
-                If (Databuffer(0).Contains("PulseCounter4")) Then
-                    MainForm.Counter4CheckBox.Checked = Databuffer(1)
-                    MainForm.PulseCounter4NameTextBox.Text = Databuffer(2)
-                    MainForm.Counter4MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
-                End If
-                If (Databuffer(0).Contains("ZeroCrossCounter1")) Then
-                    MainForm.ZeroCrossCh1CheckBox.Checked = Databuffer(1)
-                    MainForm.ZeroCrossCounter1NameTextBox.Text = Databuffer(2)
-                    MainForm.ZeroCrossCounter1MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
-                End If
-                If (Databuffer(0).Contains("ZeroCrossCounter2")) Then
-                    MainForm.ZeroCrossCh2CheckBox.Checked = Databuffer(1)
-                    MainForm.ZeroCrossCounter2NameTextBox.Text = Databuffer(2)
-                    MainForm.ZeroCrossCounter2MultiplierCoefficientNumericUpDown.Value = Double.Parse(Databuffer(3))
-                End If
-
-                If (Databuffer(0).Contains("COMPort1")) Then
-                    MainForm.UseCom1CheckBox.Checked = Databuffer(1)
-                    MainForm.COM1SensornameTextBox.Text = Databuffer(2)
-                    MainForm.COM1BaudrateComboBox.SelectedIndex = Integer.Parse(Databuffer(3))
-                    MainForm.COM1ParityComboBox.SelectedIndex = Integer.Parse(Databuffer(4))
-                    MainForm.COM1StopbitComboBox.SelectedIndex = Integer.Parse(Databuffer(5))
-                    MainForm.COM1ControlComboBox.SelectedIndex = Integer.Parse(Databuffer(6))
-                    ' The file holds the interval value itself, while the logger path multiplies
-                    ' its field by 50.
-                    MainForm.COM_12VPreheatTimeComboBox.SelectedIndex = UInteger.Parse(Databuffer(7))
-                    MainForm.COM1TransmissionIntervalNumericUpDown.Value = UInteger.Parse(Databuffer(8))
-                    MainForm.COM1DatastringslengthNumericUpDown.Value = Integer.Parse(Databuffer(9))
-                    MainForm.COM1TextEncofingComboBox.SelectedIndex = Integer.Parse(Databuffer(10))
-                End If
-                If (Databuffer(0).Contains("COMPort2")) Then
-                    MainForm.UseCom2CheckBox.Checked = Databuffer(1)
-                    MainForm.COM2SensornameTextBox.Text = Databuffer(2)
-                    MainForm.COM2BaudrateComboBox.SelectedIndex = Integer.Parse(Databuffer(3))
-                    MainForm.COM2ParityComboBox.SelectedIndex = Integer.Parse(Databuffer(4))
-                    MainForm.COM2StopbitComboBox.SelectedIndex = Integer.Parse(Databuffer(5))
-                    MainForm.COM2ControlComboBox.SelectedIndex = Integer.Parse(Databuffer(6))
-                    MainForm.COM_12VPreheatTimeComboBox.SelectedIndex = UInteger.Parse(Databuffer(7))
-                    MainForm.COM2TransmissionIntervalNumericUpDown.Value = UInteger.Parse(Databuffer(8))
-                    MainForm.COM2DatastringslengthNumericUpDown.Value = Integer.Parse(Databuffer(9))
-                    MainForm.COM2TextEncofingComboBox.SelectedIndex = Integer.Parse(Databuffer(10))
-                End If
-                ' "Equation1_2_0" gives ChannelNo 0, subChannel 1, subsubChannel 0, with digits at
-                ' positions 8, 10 and 12. Once any Equation line has been seen, a later
-                ' non-equation line no longer clears the formula checkbox.
-                If (LineCounter >= 159) Then
-                    If (Databuffer(0).Contains("Equation")) Then
-                        MathEQbuff = True
-                        MainForm.UseCalculationFormulaCheckBox.Checked = True
-                        ChannelNo = Integer.Parse(Databuffer(0).Substring(8, 1)) - 1
-                        subChannel = Integer.Parse(Databuffer(0).Substring(10, 1)) - 1
-                        subsubChannel = Integer.Parse(Databuffer(0).Substring(12, 1))
-                        MainForm.CalcParametersNamelabel(ChannelNo, subChannel, subsubChannel).Text = Databuffer(1)
-                        MainForm.CalcEquationTextBox(ChannelNo, subChannel, subsubChannel).Text = Databuffer(2)
-                    Else
-                        If Not MathEQbuff Then
-                            MainForm.UseCalculationFormulaCheckBox.Checked = False
                         End If
                     End If
+
+                    ' Maximum is 200, so the bar stays full for the lines of a longer file.
+                    ReadSettingFileDialogProgressBar.Value = Math.Min(LineCounter, ReadSettingFileDialogProgressBar.Maximum)
+
+                    LineCounter += 1
+
+                End While
+                MainForm.ADCIntervalComboBox.SelectedIndex = ADCIntervalIndex
+
+                If MainForm.UseCalculationFormulaCheckBox.Checked Then
+                    ' 計算式入力パネルを表示すると計算式名と計算式を読み込む
+                    buffint = MainForm.MainTabControl.SelectedIndex
+                    MainForm.MainTabControl.SelectedIndex = 3
+                    MainForm.DataFileCalculatorSettingTabPage.Update()
+                    MainForm.DataFileCalculatorSettingTabPage.Show()
+                    MainForm.MainTabControl.SelectedIndex = buffint
                 End If
+                MainForm.DataFileCalculatorSettingTabPage.Refresh()
 
-                ' Maximum is 200, so a file longer than 200 lines throws
-                ' ArgumentOutOfRangeException here.
-                ReadSettingFileDialogProgressBar.Value = LineCounter
-
-                LineCounter += 1
-
-            End While
-            MainForm.ADCIntervalComboBox.SelectedIndex = ADCIntervalIndex
-
-            If MainForm.UseCalculationFormulaCheckBox.Checked Then
-                ' 計算式入力パネルを表示すると計算式名と計算式を読み込む
-                buffint = MainForm.MainTabControl.SelectedIndex
-                MainForm.MainTabControl.TabIndex = 3
-                MainForm.DataFileCalculatorSettingTabPage.Update()
-                MainForm.DataFileCalculatorSettingTabPage.Show()
-                MainForm.MainTabControl.TabIndex = MainForm.MainTabControl.SelectedIndex
-            End If
-            MainForm.DataFileCalculatorSettingTabPage.Refresh()
-
-            sr.Close()
+                sr.Close()
+            Catch ex As Exception
+                ' A missing or malformed field stops the read; what was read before it stays.
+                sr.Close()
+                MessageBox.Show(ex.Message, MainForm.DialogTitleStr, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            End Try
         End If
     End Sub
 

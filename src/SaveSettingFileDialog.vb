@@ -42,11 +42,18 @@ Class SaveSettingFileDialog
         Dim Res As Boolean
         Label1.Text = "Send  dat:"
         Label2.Text = "Rcved dat:"
+        ' The logger buttons are locked too while WriteSettingFile pumps messages, then given
+        ' back the state that the connection set.
+        Dim LoggerEnabled As Boolean = SaveSettingFileToLoggerButton.Enabled
         SaveSettingFileToPCButton.Enabled = False
         SaveSettingFileCancelButton.Enabled = False
+        SaveSettingFileToLoggerButton.Enabled = False
+        SaveSettingFileBothButton.Enabled = False
         Res = WriteSettingFile()
         SaveSettingFileToPCButton.Enabled = True
         SaveSettingFileCancelButton.Enabled = True
+        SaveSettingFileToLoggerButton.Enabled = LoggerEnabled
+        SaveSettingFileBothButton.Enabled = LoggerEnabled
         Me.Close()
     End Sub
 
@@ -78,8 +85,8 @@ Class SaveSettingFileDialog
     End Sub
 
     ''' <summary>
-    ''' This returns 1 when the sequence completes and 0 on failure. Callers store the result in a
-    ''' Boolean, so 1 reads as True.
+    ''' This returns 1 when the sequence completes and 0 on failure or a closed port. Callers store
+    ''' the result in a Boolean, so 1 reads as True.
     ''' </summary>
     Friend Function WriteSettingToLogger(caller As Integer)
         Dim k As Integer
@@ -96,14 +103,14 @@ Class SaveSettingFileDialog
 
                 'SDカードのアクセスを確認
                 Readdat = ChannelSetting.SendChannelSetting(0, 0, 0, "MediaDetect", 1500)
-                ' A MediaDetect reply containing "Err" ends the write and returns 0 without a
-                ' message.
+                ' A MediaDetect reply containing "Err" ends the write with a message and returns 0.
                 If Readdat.Contains("Err") = False Then
                     If Prompt.Contains("Err") Then
                         MessageBox.Show("Can't find storage!", MainForm.DialogTitleStr, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                         Return (0)
                     End If
                 Else
+                    MessageBox.Show("Can't find storage!", MainForm.DialogTitleStr, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     Return (0)
                 End If
 
@@ -120,8 +127,10 @@ Class SaveSettingFileDialog
                 ' replaces Prompt on each pass, so only the latest chunk is tested. The bar gains
                 ' 5 per pass and drops back 10 once it passes Maximum - 5. With Maximum 200 it
                 ' cycles 195, 200 becomes 190, and so on, so it keeps moving without exceeding
-                ' Maximum.
+                ' Maximum. ReadExisting never times out, so the port's read timeout ends the wait.
+                Dim FormatStart As DateTime = DateTime.Now
                 While Not Prompt.Contains(">")
+                    If (DateTime.Now - FormatStart).TotalMilliseconds > MainForm.USBSerialPort.ReadTimeout Then Throw New TimeoutException()
                     Me.Update()
                     Prompt = MainForm.USBSerialPort.ReadExisting
                     System.Threading.Thread.Sleep(200)
@@ -149,8 +158,7 @@ Class SaveSettingFileDialog
                 ' When preheat plus interval exceeds a non-zero span, the first span in
                 ' MeasureMentSpanSecArray after the current selection that is strictly larger is
                 ' chosen. Example: preheat 30 plus interval 10 against span 30 tries later entries
-                ' until one exceeds 40. If none does, MeasureMentSpan is left at the last array
-                ' entry and the combo index is unchanged.
+                ' until one exceeds 40. If none does, the combo index and its span are unchanged.
                 If MainForm.TotalPreheatTime + thistimeinterval > MainForm.MeasureMentSpan And MainForm.MeasureMentSpan <> 0 Then
                     Dim idx As Integer
                     Dim pidx As Integer
@@ -163,6 +171,7 @@ Class SaveSettingFileDialog
                             Exit For
                         End If
                     Next
+                    MainForm.MeasureMentSpan = MainForm.MeasureMentSpanSecArray(MainForm.ADCIntervalComboBox.SelectedIndex)
                 End If
 
                 ' Index 0 is sent as "32" rather than "0". Every other index is sent as the index
@@ -432,6 +441,8 @@ Class SaveSettingFileDialog
                     ChannelSetting.SendCR()
                     MainForm.SyncMesureSettings = True
 
+            Else
+                Return (0)
             End If
         Catch ex As Exception
 
@@ -606,7 +617,8 @@ Class SaveSettingFileDialog
     '※　処理速度の影響を確認するためわざとSleepを入れています
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
-        ' This loop runs 100 steps, each sleeping for the interval passed as the argument.
+        ' This loop runs up to 100 steps, each sleeping for the interval passed as the argument,
+        ' and stops at a cancel request.
         Dim bgWorker As System.ComponentModel.BackgroundWorker = _
             DirectCast(sender, BackgroundWorker)
         Dim mSecIntarval As Integer = CInt(e.Argument)
@@ -615,6 +627,7 @@ Class SaveSettingFileDialog
             '中止ボタンがクリックされたか調べる
             If bgWorker.CancellationPending Then
                 e.Cancel = True
+                Exit For
             End If
             Threading.Thread.Sleep(mSecIntarval)
             '進捗状況を報告する

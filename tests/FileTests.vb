@@ -83,6 +83,25 @@ Public Class FileTests
                      Assert.Equal("Flow", f.ADCSensorNameTextBox(1, 0, 0).Text)
                      Assert.True(f.ADCActivationCheckBox(0, 0, 0).Checked)
                  End Sub)
+            ' More lines than the progress bar counts, then a field that is not a number.
+            Dim longer = Path.Combine(Folder, "longer.esf")
+            IO.File.WriteAllLines(longer, lines.Concat(Enumerable.Repeat("Equation1-1-0,X001,X001*3", 60)), ShiftJis)
+            done = f.BeginInvoke(Sub() f.OpenSettingFileToolStripMenuItem.PerformClick())
+            p.AnswerFile(longer)
+            Assert.True(done.AsyncWaitHandle.WaitOne(30000), "The read did not end")
+            p.Ui(Sub() Assert.Equal("X001*3", f.CalcEquationTextBox(0, 0, 0).Text))
+            Dim broken = Path.Combine(Folder, "broken.esf")
+            IO.File.WriteAllLines(broken, lines.Select(Function(l) l.Replace("CH2-1-0,False,True,Flow,0,0,1", "CH2-1-0,False,True,Flow,0,zero,1")), ShiftJis)
+            d = p.Open(Of ReadSettingFileDialog)(Sub() f.ReadSettingFileButton.PerformClick())
+            done = d.BeginInvoke(Sub() d.ReadSettingFileFromPCButton.PerformClick())
+            p.AnswerFile(broken)
+            Assert.Single(p.AnswerBoxes(done, DialogResult.OK))
+            p.WaitUntil(Function() Not d.Visible)
+            p.Ui(Sub()
+                     Assert.True(d.ReadSettingFileFromPCButton.Enabled)
+                     Assert.True(d.Cancel_Button.Enabled)
+                 End Sub)
+            IO.File.Delete(broken)
         End Using
     End Sub
 
@@ -92,6 +111,24 @@ Public Class FileTests
         IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(FileTests).Assembly.Location), "data", "sample.emj"), file, True)
         IO.File.Delete(Path.Combine(Folder, "sample_0.csv"))
         Return file
+    End Function
+
+    ''' <summary>
+    ''' A data file of sample.emj's header and its first record n times, numbered 1 to n, with the
+    ''' last cut bytes left out.
+    ''' </summary>
+    Private Shared Function DataFile(ByVal n As Integer, ByVal cut As Integer) As String
+        Dim bytes = IO.File.ReadAllBytes(Sample())
+        Dim first = bytes.Length - 3 * 59
+        Dim file As New List(Of Byte)(Text.Encoding.ASCII.GetBytes(Text.Encoding.ASCII.GetString(bytes, 0, first).Replace("MeasurePoint,3", "MeasurePoint," & n)))
+        For number = 1 To n
+            file.AddRange(BitConverter.GetBytes(number))
+            file.AddRange(bytes.Skip(first + 4).Take(55))
+        Next
+        Dim name = Path.Combine(Folder, "records.emj")
+        IO.File.Delete(Path.Combine(Folder, "records_1.csv"))
+        IO.File.WriteAllBytes(name, file.Take(file.Count - cut).ToArray())
+        Return name
     End Function
 
     ''' <summary>Convert > ConvertDataFile on a file, answering its closing message box.</summary>
@@ -113,6 +150,18 @@ Public Class FileTests
             Assert.Equal({"1,2025/3/4 5:6:7,23.00,3.60,100.50,300.50,10.2500,10,51,GPS#0001",
                           "2,2025/3/4 5:16:7,24.00,3.60,200.50,300.50,10.2500,20,52,GPS#0002",
                           "3,2025/3/4 5:26:7,25.00,3.60,300.50,300.50,10.2500,30,53,GPS#0003"}, records)
+            Assert.All(records, Sub(r) Assert.Equal(-1, r.IndexOf(ChrW(0))))
+            ' The last record of a read of 100 bytes or less, and not the cut one after it, which
+            ' the bytes left in the buffer by the read before would complete.
+            Assert.Equal("Data conversion finished.", Convert(p, DataFile(200, 29)))
+            Dim rows = IO.File.ReadAllLines(Path.Combine(Folder, "records_0.csv"), ShiftJis).Where(Function(l) l.Contains("GPS#")).ToList()
+            Assert.Equal(199, rows.Count)
+            Assert.StartsWith("199,", rows.Last())
+            ' A log longer than a CSV file holds goes on in a second file.
+            Assert.Equal("Data conversion finished.", Convert(p, DataFile(65400, 0)))
+            Dim counts = {0, 1}.Select(Function(n) IO.File.ReadLines(Path.Combine(Folder, "records_" & n & ".csv"), ShiftJis).Count(Function(l) l.Contains("GPS#"))).ToList()
+            Assert.InRange(counts(1), 1, 1000)
+            Assert.Equal(65400, counts.Sum())
             ' A file that is not a logger data file is refused.
             Dim other = Path.Combine(Folder, "other.emj")
             IO.File.WriteAllText(other, "Hello,world" & vbCrLf & New String("x"c, 200))

@@ -24,11 +24,14 @@ Public Class FirmwareTests
         Return Enumerable.Range(0, count * 4).Select(Function(n) CByte(If(n Mod 4 = 3, 0, (seed + 7 * n) And &HFF))).ToArray()
     End Function
 
-    ''' <summary>A MIJ01_ HEX file: two records in row 0 and one at device address 0x1000.</summary>
-    Private Shared Function HexFile(ByVal name As String, ByVal lastRecord As String) As String
+    ''' <summary>
+    ''' A MIJ01_ HEX file whose records are out of address order: one in row 0, two at device
+    ''' address 0x1000 (the first of them given) and one in the top erase page, at 0x15780.
+    ''' </summary>
+    Private Shared Function HexFile(ByVal name As String, ByVal firstRecord As String) As String
         Dim file = Path.Combine(Folder, name)
-        IO.File.WriteAllText(file, String.Join(vbCrLf, {Record(0, 4, {0, 0}), Record(0, 0, Code(1, 4)), Record(&H10, 0, Code(2, 4)),
-                                                         lastRecord, Record(0, 1, {})}) & vbCrLf)
+        IO.File.WriteAllText(file, String.Join(vbCrLf, {Record(0, 4, {0, 0}), firstRecord, Record(0, 0, Code(1, 4)), Record(&H2010, 0, Code(2, 4)),
+                                                         Record(0, 4, {0, 2}), Record(&HAF00, 0, Code(4, 4)), Record(0, 1, {})}) & vbCrLf)
         Return file
     End Function
 
@@ -58,7 +61,7 @@ Public Class FirmwareTests
             p.SetValue(0, 0, 0, "MCURESET", "1500")
             p.Ui(Sub() f.USBSerialPort.Close())
             Dim handle = OpenPIC(Program.LoggerPort, 115200, 3000)
-            For Each row In {(0UI, Code(1, 4).Concat(Code(2, 4)).ToArray()), (&H1000UI, Code(3, 4))}
+            For Each row In {(0UI, Code(1, 4)), (&H1000UI, Code(3, 4).Concat(Code(2, 4)).ToArray()), (&H15780UI, Code(4, 4))}
                 Dim pic As New PIC With {.BootCmd = 1, .BootAddr = row.Item1, .BytesPerBlock = 4, .BootDatLen = row.Item2.Length, .MaxRetrys = 2}
                 Dim buffer(row.Item2.Length - 1) As Byte
                 Assert.Equal(row.Item2.Length, ReadPIC(handle, pic, buffer(0)))

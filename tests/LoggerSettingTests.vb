@@ -78,6 +78,19 @@ Public Class LoggerSettingTests
     End Sub
 
     <Fact>
+    Public Sub SaveToLoggerReportsAClosedPortAndNoStorage()
+        Using logger As New ScriptedLogger, p As New Program
+            Dim f As MainForm = p.Main
+            Assert.Equal(0, CInt(p.Ui(Function() Global.E_LOGsetting.My.MyProject.Forms.SaveSettingFileDialog.WriteSettingToLogger(0))))
+            p.Connect(ScriptedLogger.Port)
+            logger.Script("Send 000 MediaDetect", "MediaDetect\nErr 01\n")
+            Dim d = p.Open(Of SaveSettingFileDialog)(Sub() f.SaveSettingFileButton.PerformClick())
+            Dim done = d.BeginInvoke(Sub() d.SaveSettingFileToLoggerButton.PerformClick())
+            Assert.Equal({"Can't find storage!"}, p.AnswerBoxes(done, DialogResult.OK))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DefaultsToFactorySettingResetsTheFormAndTheLogger()
         Using p As New Program
             Dim f As MainForm = p.Main

@@ -143,3 +143,38 @@ Public Class Program
         End Try
     End Sub
 End Class
+
+''' <summary>
+''' A scripted logger behind socat at a port of its own, started before the program (whose port
+''' list is made at its start) and ended by its process. Each command that starts with a key of
+''' its script gets that key's reply, with \n between lines; any other command gets none.
+''' </summary>
+Public Class ScriptedLogger
+    Implements IDisposable
+
+    Public Const Port As String = "/dev/ttyACM2"
+    Private ReadOnly Folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "elog-scripted")).FullName
+    Private ReadOnly Table As String = IO.Path.Combine(Folder, "script.tsv")
+    Private ReadOnly Socat As Diagnostics.Process
+
+    Public Sub New()
+        Script()
+        Dim shell = IO.Path.Combine(Folder, "logger.sh")
+        IO.File.WriteAllText(shell, "while IFS= read -r -d $'\r' c; do c=${c#$'\n'}; while IFS=$'\t' read -r k r; do" &
+                             " if [[ $c == ""$k""* ]]; then printf ""$r""; break; fi; done < ""$1""; done" & vbLf)
+        Socat = Diagnostics.Process.Start("socat", "pty,link=" & Port & ",raw,echo=0 EXEC:'bash " & shell & " " & Table & "'")
+        Threading.Thread.Sleep(1000)
+    End Sub
+
+    ''' <summary>Sets the script: pairs of command start and reply, after the replies that a connect needs.</summary>
+    Public Sub Script(ParamArray pairs() As String)
+        Dim lines = pairs.Concat({"Send 000 ReadSerialNo", "ReadSerialNo\nELOG-0002\n", "Send 000 FirmVers", "FirmVers\n1.50\n",
+                                  "Send 000 TempCalVol", "TempCalVol\n1258291\n", "Send 000 TempCalRoomTemp", "TempCalRoomTemp\n250\n"}).ToArray()
+        IO.File.WriteAllLines(Table, Enumerable.Range(0, lines.Length \ 2).Select(Function(n) lines(2 * n) & vbTab & lines(2 * n + 1)))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Socat.Kill()
+        Socat.Dispose()
+    End Sub
+End Class
