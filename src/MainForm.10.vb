@@ -241,11 +241,10 @@ Partial Public Class MainForm
         If UseCom2CheckBox.Checked Then onetimeSensingTime = onetimeSensingTime + COM_12VPreheatTimeComboBox.SelectedIndex
 
         ' Interval index 0 ignores the sensing time and divides capacity by 60 and then 24. For
-        ' example, 2400 gives 40.0 and then 1.666.... That result is displayed unrounded, because
-        ' the rounding to one decimal happens before the division by 24.
+        ' example, 2400 gives 40.0 and then 1.7, rounded to one decimal like the other branch.
         If ADCIntervalComboBox.SelectedIndex = 0 Then
             使用年数 = Double.Parse(BatterrCapacityInputNumericUpDown.Value) / (60.0) '/ mAh --> mAm
-            BatterrLifeMaskedTextBox.Text = (CDbl(使用年数.ToString("0.0")) / 24.0)
+            BatterrLifeMaskedTextBox.Text = (使用年数 / 24.0).ToString("0.0")
 
         Else
 
@@ -509,9 +508,9 @@ Partial Public Class MainForm
             DisconnectToolStripMenuItem.Text = "Connect"
         End If
 
-        ' Only entries starting with "COM" change the port name; any other entry keeps the
-        ' previous one. The comparison is case-sensitive.
-        If SerialPortComboBox.Text.StartsWith("COM") Then
+        ' Only entries starting with "COM" change the port name, and only while the port is
+        ' closed; any other entry keeps the previous one. The comparison is case-sensitive.
+        If SerialPortComboBox.Text.StartsWith("COM") And Not USBSerialPort.IsOpen Then
             USBSerialPort.PortName = SerialPortComboBox.Text
         End If
     End Sub

@@ -344,8 +344,8 @@ Partial Public Class MainForm
         For index = 0 To index_max_num
             For subindex = 0 To subindex_max_num
                 For extindex = 0 To extindex_max_num
-                    If ADCActivationCheckBox(index, subindex, extindex).Checked = 1 Then
-                        TotalPreheatTime += PreheatTimeSecArray(ADCPreheatTimeComboBox(index, index, extindex).SelectedIndex)
+                    If ADCActivationCheckBox(index, subindex, extindex).Checked = True Then
+                        TotalPreheatTime += PreheatTimeSecArray(ADCPreheatTimeComboBox(index, subindex, extindex).SelectedIndex)
                     End If
                 Next
             Next

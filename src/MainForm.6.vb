@@ -210,18 +210,12 @@ Partial Public Class MainForm
                 ADCInputRangeComboBox(tempindex, tempsubindex, tempextindex).Items.Add(InputRangeArray(0))
                 ADCInputRangeComboBox(tempindex, tempsubindex, tempextindex).Items.Add(InputRangeArray(1))
                 ADCInputRangeComboBox(tempindex, tempsubindex, tempextindex).Items.Add(InputRangeArray(2))
-                ' Only extindex 0 gets its position back. Extended slots are left with no range
-                ' selected after the rebuild.
-                If tempextindex = 0 Then
-                    ADCInputRangeComboBox(tempindex, tempsubindex, tempextindex).SelectedIndex = tempselectindex '5bit
-                End If
+                ADCInputRangeComboBox(tempindex, tempsubindex, tempextindex).SelectedIndex = tempselectindex '5bit
                 ADCInputRangeComboBox(tempindex, tempsubindex + 1, tempextindex).Items.Clear() 'selectIndex=0 5bit
                 ADCInputRangeComboBox(tempindex, tempsubindex + 1, tempextindex).Items.Add(InputRangeArray(0))
                 ADCInputRangeComboBox(tempindex, tempsubindex + 1, tempextindex).Items.Add(InputRangeArray(1))
                 ADCInputRangeComboBox(tempindex, tempsubindex + 1, tempextindex).Items.Add(InputRangeArray(2))
-                If tempextindex = 0 Then
-                    ADCInputRangeComboBox(tempindex, tempsubindex + 1, tempextindex).SelectedIndex = tempselectindex '5bit
-                End If
+                ADCInputRangeComboBox(tempindex, tempsubindex + 1, tempextindex).SelectedIndex = tempselectindex '5bit
 
                 ' Coming back from differential the saved type is 0 to 2, which always exists in
                 ' the full five-entry list.

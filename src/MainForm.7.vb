@@ -47,7 +47,7 @@ Partial Public Class MainForm
         ' entries end after being stored.
         If eIndex = 0 Then
             If ADCMeasureMethodComboBox(mIndex, sIndex, eIndex).SelectedIndex = 0 Then
-                ADCPreheatTimeComboBox(mIndex, sIndex, eIndex).Text = CType(sender, System.Windows.Forms.ComboBox).SelectedIndex
+                ADCPreheatTimeComboBox(mIndex, sIndex, eIndex).SelectedIndex = CType(sender, System.Windows.Forms.ComboBox).SelectedIndex
             Else
                 ' For any method other than 0, paired sub-indexes share one preheat time.
                 ' Sub-index 0 pairs with 1, and any other sub-index pairs with the one below it.
@@ -122,8 +122,8 @@ Partial Public Class MainForm
             MessageBox.Show("Measurement Interval shuld to be longer than Total Operatiing Time !", "Warning!", _
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' Only later entries of MeasureMentSpanSecArray are tried. The first one whose span is
-            ' strictly greater than the total is selected. If none fits, the selection stays as it
-            ' was and MeasureMentSpan is left at the last entry tried.
+            ' strictly greater than the total is selected. If none fits, the selection and its span
+            ' stay as they were.
             For i = SelectedIntervalIndex + 1 To MeasureMentSpanSecArray.Length - 1
                 MeasureMentSpan = MeasureMentSpanSecArray(i)
                 If TotalPreheatTime + MesurementTime < MeasureMentSpan Then
@@ -131,6 +131,7 @@ Partial Public Class MainForm
                     Exit For
                 End If
             Next i
+            MeasureMentSpan = MeasureMentSpanSecArray(ADCIntervalComboBox.SelectedIndex)
         End If
     End Sub
 
@@ -399,13 +400,16 @@ Partial Public Class MainForm
                                 Replace(CalcDispVariableLabels(mIndex, sIndex, eIndex).Text, _
                                 MesuredVoltage(mIndex, sIndex, eIndex).ToString)
                             ElseIf caller = 1 Then
-                                ' Test values must parse with CDbl. The round trip through Double
-                                ' normalises the text, so "1.50" becomes "1.5".
+                                ' A numeric test value goes through Double, which normalises the
+                                ' text, so "1.50" becomes "1.5". Any other text goes in as typed,
+                                ' and the evaluation reports it.
                                 If CalcTestValueTextBox(mIndex, sIndex, eIndex).Created = True Then
                                     CalcEquationStr(index, subindex, extindex) = _
                                     CalcEquationStr(index, subindex, extindex).Replace _
                                     (CalcDispVariableLabels(mIndex, sIndex, eIndex).Text, _
-                                    CDbl(CalcTestValueTextBox(mIndex, sIndex, eIndex).Text).ToString)
+                                    If(IsNumeric(CalcTestValueTextBox(mIndex, sIndex, eIndex).Text), _
+                                    CDbl(CalcTestValueTextBox(mIndex, sIndex, eIndex).Text).ToString, _
+                                    CalcTestValueTextBox(mIndex, sIndex, eIndex).Text))
                                 End If
                             End If
                         End If

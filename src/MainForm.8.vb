@@ -123,10 +123,10 @@ Partial Public Class MainForm
 
     Private Sub SerialNumberInputTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SerialNumberInputTextBox.TextChanged
 
-        ' Assigning Text raises TextChanged again, and the second pass sees at most 15 characters
+        ' Assigning Text raises TextChanged again, and the second pass sees at most 16 characters
         ' and stops.
         If SerialNumberInputTextBox.TextLength > 16 Then
-            SerialNumberInputTextBox.Text = SerialNumberInputTextBox.Text.Substring(0, 15)
+            SerialNumberInputTextBox.Text = SerialNumberInputTextBox.Text.Substring(0, 16)
         End If
 
     End Sub
@@ -198,7 +198,10 @@ Partial Public Class MainForm
                                     ' The loop only tests for an empty read, so the first
                                     ' non-empty chunk ends the wait whether or not it holds the
                                     ' ">" prompt. Only empty reads repeat, every 10 ms.
+                                    ' ReadExisting never times out, so the port's read timeout ends the wait.
+                                    Dim CalStart As DateTime = DateTime.Now
                                     While ReturnDataStr = ""
+                                        If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
 
                                         ReturnDataStr = USBSerialPort.ReadExisting()
                                         ' The sleep runs on the UI thread, so the form neither
@@ -294,7 +297,9 @@ Partial Public Class MainForm
                                 ReturnDataStr = ""
                                 ' Ends on the first non-empty read, with or without ">", like the
                                 ' offset wait.
+                                Dim CalStart As DateTime = DateTime.Now
                                 While ReturnDataStr = ""
+                                    If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
 
                                     ReturnDataStr = USBSerialPort.ReadExisting()
                                     Threading.Thread.Sleep(10)
@@ -395,7 +400,9 @@ Partial Public Class MainForm
 
                                     ReturnDataStr = ""
                                     ' Ends on the first non-empty read, with or without ">".
+                                    Dim CalStart As DateTime = DateTime.Now
                                     While ReturnDataStr = ""
+                                        If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
 
                                         ReturnDataStr = USBSerialPort.ReadExisting()
                                         Threading.Thread.Sleep(10)
@@ -494,7 +501,9 @@ Partial Public Class MainForm
                             If ReturnDataStr.Contains("SYSGCAL") = True Then
                                 ReturnDataStr = ""
                                 ' Ends on the first non-empty read, with or without ">".
+                                Dim CalStart As DateTime = DateTime.Now
                                 While ReturnDataStr = ""
+                                    If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
 
                                     ReturnDataStr = USBSerialPort.ReadExisting()
                                     Threading.Thread.Sleep(10)

@@ -123,9 +123,10 @@ Partial Public Class MainForm
         Try
             If USBSerialPort.IsOpen = True Then
                 Dim ReadSerialData As String = ""
-                ' The reply is not checked. Only an exception gives feedback, and on this path the
-                ' form stays open.
+                ' An "Err" reply gives the same message as an exception, and on this path the form
+                ' stays open.
                 ReadSerialData = ChannelSetting.SetChannelSetting(0, 0, 0, "RTCCAL", RTCCalValue_NumericUpDown.Value.ToString) '<--- Not required to calculate
+                If ReadSerialData.Contains("Err") Then Throw New TimeoutException()
             End If
         Catch excpt As Exception
             Dim DR As DialogResult
@@ -177,9 +178,9 @@ Partial Public Class MainForm
             ' input is labelled by row 0's method.
             If ADCMeasureMethodComboBox(i, j, 0).SelectedIndex = 0 Then
                 'SE<ADC+1><-(ADC*2+Sel-1)>
-                If ADCMUXCheckBoxCh(i, j).Checked = True Then
-                    ' For example, i = 0, j = 1, k = 2 gives "SE1-4". Without MUX, i = 1, j = 0
-                    ' gives "SE3".
+                If ADCMUXCheckBoxCh(i, j).Checked = True And k <> 0 Then
+                    ' For example, i = 0, j = 1, k = 2 gives "SE1-4". Without MUX, or on row k =
+                    ' 0, i = 1, j = 0 gives "SE3".
                     .Text = "SE" & (i + 1).ToString & "-" & (k * 2 + j - 1).ToString
                 Else
                     .Text = "SE" & (i * 2 + j + 1).ToString
@@ -293,8 +294,10 @@ Partial Public Class MainForm
             .Visible = True
             .Enabled = True
             ' On a rebuild the type list depends on the method of row 0: five types for method 0,
-            ' three otherwise. With MUX on, the sub-rows copy row 0's selection.
+            ' three otherwise. With MUX on, the sub-rows copy row 0's selection; otherwise the
+            ' selection held before Items.Clear is put back.
             If ADCSensorTypeComboBox(i, j, k).Created = True Then
+                Dim TypeIndex As Integer = .SelectedIndex
                 If ADCMeasureMethodComboBox(i, j, 0).SelectedIndex = 0 Then
                     .Items.Clear()
                     .Items.Add(SensorTypeArray(0))
@@ -311,7 +314,7 @@ Partial Public Class MainForm
                 If ADCMUXCheckBoxCh(i, j).Checked = True Then 'if mux Checked
                     .SelectedIndex = ADCSensorTypeComboBox(i, j, 0).SelectedIndex
                 Else
-                    .SelectedIndex = ADCSensorTypeComboBox(i, j, k).SelectedIndex
+                    .SelectedIndex = TypeIndex
                 End If
             Else
                 ' A first build always offers only the first three types and selects the first.
@@ -387,7 +390,7 @@ Partial Public Class MainForm
                     .Text = InputRangeArray(5)
                 End If
             End If
-            .Text = InputRangeArray(.SelectedIndex)
+            .Text = .Items(.SelectedIndex)
             .DropDownStyle = ComboBoxStyle.DropDownList
             .Location = New System.Drawing.Point(nextpos_x, nextpos_y)
             nextpos_x = .Location.X + .Size.Width + hGap

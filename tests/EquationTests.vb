@@ -19,6 +19,13 @@ Public Class EquationTests
                      f.CalcEquationTextBox(0, 0, 0).Text = "X001*2+1"
                      f.CalcCheckEquationBtn(0, 0, 0).PerformClick()
                      Assert.Equal("7", f.CalcResultTextBox(0, 0, 0).Text)
+                     f.CalcTestValueTextBox(0, 0, 0).Text = ""
+                 End Sub)
+            ' A blank test value makes the check fail, as a bad equation does.
+            Assert.Equal({"Can't Execute Equation!"}, p.Answer(Sub() f.CalcCheckEquationBtn(0, 0, 0).PerformClick(), DialogResult.OK))
+            p.Ui(Sub()
+                     Assert.StartsWith("Error ", f.CalcResultTextBox(0, 0, 0).Text)
+                     f.CalcTestValueTextBox(0, 0, 0).Text = "3"
                      f.CalcEquationTextBox(0, 0, 0).Text = "Sqr(X001)^2 - 10 \ 3 + 7 Mod 4"
                      f.CalcEquationTextBox(0, 0, 0).Focus()
                      f.CalcTestValueTextBox(0, 0, 0).Focus()

@@ -60,6 +60,24 @@ Public Class LoggerTests
     End Sub
 
     <Fact>
+    Public Sub ALoggerThatAnswersWithAnErrorOrAShortClockIsReported()
+        Using logger As New ScriptedLogger, p As New Program
+            Dim f As MainForm = p.Main
+            p.Connect(ScriptedLogger.Port)
+            logger.Script("Set 000 RTCCTime", "Err 02\n")
+            Assert.Equal({"Communication timeout!" & vbCrLf & "Logger Not Found!"}, p.Answer(Sub() f.SetTimeBtn.PerformClick(), DialogResult.OK))
+            ' A clock reply too short to read ends Read Now with the buttons given back.
+            logger.Script("Send 000 BATVOL", "BATVOL\n5000000\n", "Send 000 RTCCTime", "RTCCTime\n25:03:04\n")
+            Assert.Equal({"Communication timeout!" & vbCrLf & "Logger Not Found!"}, p.Answer(Sub() f.DispRefleshButton.PerformClick(), DialogResult.OK))
+            p.Ui(Sub()
+                     Assert.True(f.DispRefleshButton.Enabled)
+                     Assert.True(f.DispAutoReadButton.Enabled)
+                     Assert.False(f.DispRefleshCancelButton.Enabled)
+                 End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReadNowShowsWhatTheLoggerMeasures()
         Using p As New Program
             Dim f As MainForm = p.Main

@@ -38,6 +38,9 @@ Public Class StartTests
                      f.ADCMUXCheckBoxCh(0, 0).Checked = True
                      Assert.True(f.ADCActivationCheckBox(0, 0, 1).Created)
                      Assert.False(f.ADCActivationCheckBox(0, 0, 0).Enabled)
+                     ' A MUX row switched from differential to single-ended keeps its range.
+                     f.ADCMeasureMethodComboBox(0, 0, 1).SelectedIndex = 0
+                     Assert.Equal(2, f.ADCInputRangeComboBox(0, 0, 1).SelectedIndex)
                      f.ADCMUXCheckBoxCh(0, 0).Checked = False
                      Assert.True(f.ADCActivationCheckBox(0, 0, 0).Checked)
                      ' Differential lists the +- ranges; single-ended the 0-x ones.
