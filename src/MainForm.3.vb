@@ -231,8 +231,6 @@ Partial Public Class MainForm
 				DispBatteryVoltageMaskedTextBox.Text = Math.Round(convertdouble, 3).ToString("0.00")
 			Else
 				DispRefleshButton.Enabled = True
-				DispRefleshCancelButton.Enabled = False
-				DispAutoReadButton.Enabled = True
 				Exit Sub
 			End If
 
@@ -564,14 +562,12 @@ Partial Public Class MainForm
 			End If
 			' Sent after every completed refresh. The early exits above skip it.
 			ChannelSetting.SendCR()
-			DispRefleshButton.Enabled = True
-			DispRefleshCancelButton.Enabled = False
-			DispAutoReadButton.Enabled = True
 		Catch ex As Exception
-			' A reply that does not parse, such as a short clock, ends the refresh as a timeout
-			' and gives the buttons back.
+			' A reply that does not parse, such as a short clock, ends the refresh as a timeout.
 			MessageBox.Show("Communication timeout!" + vbCrLf + "Logger Not Found!", DialogTitleStr, MessageBoxButtons.OK,
 							MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+		Finally
+			' However the refresh ends, the buttons are given back.
 			DispRefleshButton.Enabled = True
 			DispRefleshCancelButton.Enabled = False
 			DispAutoReadButton.Enabled = True

@@ -804,11 +804,11 @@ Friend Class ReadSettingFileDialog
                 End If
                 MainForm.DataFileCalculatorSettingTabPage.Refresh()
 
-                sr.Close()
             Catch ex As Exception
                 ' A missing or malformed field stops the read; what was read before it stays.
-                sr.Close()
                 MessageBox.Show(ex.Message, MainForm.DialogTitleStr, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Finally
+                sr.Close()
             End Try
         End If
     End Sub

@@ -104,12 +104,7 @@ Class SaveSettingFileDialog
                 'SDカードのアクセスを確認
                 Readdat = ChannelSetting.SendChannelSetting(0, 0, 0, "MediaDetect", 1500)
                 ' A MediaDetect reply containing "Err" ends the write with a message and returns 0.
-                If Readdat.Contains("Err") = False Then
-                    If Prompt.Contains("Err") Then
-                        MessageBox.Show("Can't find storage!", MainForm.DialogTitleStr, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                        Return (0)
-                    End If
-                Else
+                If Readdat.Contains("Err") Then
                     MessageBox.Show("Can't find storage!", MainForm.DialogTitleStr, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     Return (0)
                 End If
