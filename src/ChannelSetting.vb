@@ -27,8 +27,8 @@ Public Class ChannelSetting
                 ' this command.
                 MainForm.USBSerialPort.DiscardInBuffer()
                 MainForm.USBSerialPort.DiscardOutBuffer()
-                MainForm.USBSerialPort.ReadTimeout = 1500
-                MainForm.USBSerialPort.WriteTimeout = 1500
+                MainForm.USBSerialPort.ReadTimeout = SerialTimeout
+                MainForm.USBSerialPort.WriteTimeout = SerialTimeout
 
                 ' An empty value is a query, so reads get 20 s instead of 1.5 s. The first line
                 ' read is returned without checking it for cmd.

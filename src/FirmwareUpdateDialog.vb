@@ -71,8 +71,8 @@ Public Class FirmwareUpdateDialog
                         MainForm.USBSerialPort.DataBits = 8
                         MainForm.USBSerialPort.StopBits = IO.Ports.StopBits.One
                         MainForm.USBSerialPort.Handshake = IO.Ports.Handshake.None
-                        MainForm.USBSerialPort.ReadTimeout = 1500
-                        MainForm.USBSerialPort.WriteTimeout = 1500
+                        MainForm.USBSerialPort.ReadTimeout = MainForm.SerialTimeout
+                        MainForm.USBSerialPort.WriteTimeout = MainForm.SerialTimeout
                         Thread.Sleep(100)                                               'Wait 0.1sec
                     End If
                     ChannelSetting.SetChannelSetting(0, 0, 0, "MCURESET", CStr(1500UI))

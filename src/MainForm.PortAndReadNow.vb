@@ -22,8 +22,8 @@ Partial Public Class MainForm
 				USBSerialPort.DataBits = 8
 				USBSerialPort.StopBits = StopBits.One
 				USBSerialPort.Handshake = Handshake.None
-				USBSerialPort.ReadTimeout = 1500
-				USBSerialPort.WriteTimeout = 1500
+				USBSerialPort.ReadTimeout = SerialTimeout
+				USBSerialPort.WriteTimeout = SerialTimeout
 				ToggleConnectBtnStatus(True)
 			Else
 				If USBSerialPort.IsOpen Then
@@ -295,7 +295,7 @@ Partial Public Class MainForm
 							End If
 							' Timeout grows with the channel preheat: 1500 ms plus the preheat seconds
 							' × 1000.
-							recstr = ChannelSetting.SendChannelSetting(j + 1, k, l, "ScanCh", 1500 + PreheatTimeSecArray(ADCPreheatTimeComboBox(j, k, l).SelectedIndex) * 1000)
+							recstr = ChannelSetting.SendChannelSetting(j + 1, k, l, "ScanCh", SerialTimeout + PreheatTimeSecArray(ADCPreheatTimeComboBox(j, k, l).SelectedIndex) * 1000)
 							If recstr.Contains("Err") = False Then
 								range = ChannelSetting.ConvertVolRangeIndex(ADCMeasureMethodComboBox(j, k, l).SelectedIndex, ADCInputRangeComboBox(j, k, l).SelectedIndex, "Read")
 								' Full scale is 8388608 counts, so a raw 4194304 is half of

@@ -110,7 +110,7 @@ Friend Class ReadSettingFileDialog
                 ReadSettingFileDialogLabel.Text = "Read Mesurement setting..."
                 'ロガー設定を読み込む
                 'Fname
-                recvstring = ChannelSetting.SendChannelSetting(0, 0, 0, "SetFName", 1500)
+                recvstring = ChannelSetting.SendChannelSetting(0, 0, 0, "SetFName", MainForm.SerialTimeout)
                 ' An empty file-name reply ends the read silently, before any form field is
                 ' touched.
                 If (recvstring <> "") Then
@@ -124,7 +124,7 @@ Friend Class ReadSettingFileDialog
                     Exit Sub
                 End If
                 'Sname
-                recvstring = ChannelSetting.SendChannelSetting(0, 0, 0, "StatName", 1500)
+                recvstring = ChannelSetting.SendChannelSetting(0, 0, 0, "StatName", MainForm.SerialTimeout)
                 ' On "Err" the station name already on the form is kept. An empty reply still
                 ' overwrites it.
                 If (recvstring.Contains("Err") = False) Then
@@ -165,7 +165,7 @@ Friend Class ReadSettingFileDialog
                         MainForm.ADCMUXCheckBoxCh(ChannelNo, subChannel).Checked = False
                         For subsubChannel = 0 To MainForm.extindex_max_num
                             'MUXチャンネルか確認
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, 0, "UseMUXCh", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, 0, "UseMUXCh", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 ' The reply must be a bare integer. Any other text throws in
                                 ' Integer.Parse and ends the whole read in the Catch.
@@ -177,13 +177,13 @@ Friend Class ReadSettingFileDialog
                             End If
 
                             'MesurementMethod
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "MeMethod", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "MeMethod", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 ADCMesurementMethodBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(recvstring)
                             End If
 
                             'Activation
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "ActiveCh", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "ActiveCh", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 If (Integer.Parse(recvstring) = 1) Then
                                     ADCActivateBuff(ChannelNo, subChannel, subsubChannel) = True
@@ -193,7 +193,7 @@ Friend Class ReadSettingFileDialog
                             End If
 
                             'Sensor Name
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "SensName", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "SensName", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 ' Only leading blanks are trimmed. The space that replaced the CR
                                 ' stays at the end.
@@ -203,13 +203,13 @@ Friend Class ReadSettingFileDialog
                             End If
 
                             'Mesurement Method
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "MeMethod", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "MeMethod", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 ADCMesurementMethodBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(recvstring)
                             End If
 
                             'Input Range
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "VolRange", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "VolRange", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 buffint4 = Integer.Parse(recvstring)
                                 ' The conversion uses the method just read and buffered above.
@@ -218,19 +218,19 @@ Friend Class ReadSettingFileDialog
                             End If
 
                             'Sensor Type 
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "Type", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "Type", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 ADCSensorTypeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(recvstring)
                             End If
 
                             'Sensor Voltage
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "OutVolta", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "OutVolta", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 ADCSensorVoltageBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(recvstring)
                             End If
 
                             'Preheat Time
-                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "PreheatT", 1500)
+                            recvstring = ChannelSetting.SendChannelSetting(ChannelNo + 1, subChannel, subsubChannel, "PreheatT", MainForm.SerialTimeout)
                             If (recvstring.Contains("Err") = False) Then
                                 ADCPreheatTimeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(recvstring)
                             End If
@@ -307,7 +307,7 @@ Friend Class ReadSettingFileDialog
                 Next ChannelNo
                 '---------------------------------------------------------------
                 'Voltage TEMPERATURE
-                recvstring = ChannelSetting.SendChannelSetting(0, 0, 0, "MeasTempBatVol", 1500)
+                recvstring = ChannelSetting.SendChannelSetting(0, 0, 0, "MeasTempBatVol", MainForm.SerialTimeout)
                 ' 0 = neither, 1 = PCB temperature only, 2 = battery voltage only, 3 = both. Any
                 ' other number leaves both boxes unchanged. A non-numeric reply throws into the
                 ' Catch.
@@ -332,18 +332,18 @@ Friend Class ReadSettingFileDialog
                     ' Lets pending UI messages run between requests. The buttons were disabled
                     ' beforehand, so their handlers are not re-entered.
                     Application.DoEvents()
-                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "UseCount", 1500)
+                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "UseCount", MainForm.SerialTimeout)
                     If Integer.Parse(recvstring) = 1 Then
                         UseCount = 1
                     Else
                         UseCount = 0
                     End If
-                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "CntName", 1500)
+                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "CntName", MainForm.SerialTimeout)
                     ' The accumulated count is stored in CounterAccum even for an unused counter.
                     ' The name and count text are written only when the counter is in use, so a
                     ' disabled counter keeps the text already on the form.
                     bufstr = LTrim(RTrim(recvstring.Replace(vbCr, " ")))
-                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "Counters", 1500)
+                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "Counters", MainForm.SerialTimeout)
                     ' Double.Parse uses the current culture's decimal separator.
                     MainForm.CounterAccum(CountNo) = Double.Parse(recvstring)
                     Select Case CountNo
@@ -406,13 +406,13 @@ Friend Class ReadSettingFileDialog
                 UseCom = 0
                 For CountNo = 1 To 2
                     Application.DoEvents()
-                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "UseCOM", 1500)
+                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "UseCOM", MainForm.SerialTimeout)
                     If Integer.Parse(recvstring) = 1 Then
                         UseCom = 1
                     Else
                         UseCom = 0
                     End If
-                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "ComName", 1500)
+                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "ComName", MainForm.SerialTimeout)
                     bufstr = LTrim(RTrim(recvstring.Replace(vbCr, " ")))
                     If (CountNo = 1) Then
                         MainForm.COM1SensornameTextBox.Text = bufstr
@@ -420,7 +420,7 @@ Friend Class ReadSettingFileDialog
                         MainForm.COM2SensornameTextBox.Text = bufstr
                     End If
 
-                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "COMPORTSETTING", 1500)
+                    recvstring = ChannelSetting.SendChannelSetting(CountNo, 0, 0, "COMPORTSETTING", MainForm.SerialTimeout)
                     recvstring = LTrim(recvstring)
                     ' The reply is split on single spaces into seven fields in this order: baud,
                     ' parity, stop bit, control, 12 V preheat, interval, data length. Fewer fields
@@ -461,7 +461,7 @@ Friend Class ReadSettingFileDialog
                     End If
                     ReadSettingFileDialogProgressBar.Value += 1
                 Next
-                recvstring = ChannelSetting.SendChannelSetting(0, 0, 0, "Interval", 1500)
+                recvstring = ChannelSetting.SendChannelSetting(0, 0, 0, "Interval", MainForm.SerialTimeout)
                 If (recvstring.Contains("Err") = False) Then
                     ' A reply of 32 maps to combo index 0. Any other number is used as the index
                     ' itself.

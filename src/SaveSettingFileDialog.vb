@@ -98,11 +98,11 @@ Class SaveSettingFileDialog
 
                 ' A read or write that takes longer than 1500 ms throws. It lands in the Catch
                 ' below, which reports a communication timeout.
-                MainForm.USBSerialPort.ReadTimeout = 1500
-                MainForm.USBSerialPort.WriteTimeout = 1500
+                MainForm.USBSerialPort.ReadTimeout = MainForm.SerialTimeout
+                MainForm.USBSerialPort.WriteTimeout = MainForm.SerialTimeout
 
                 'SDカードのアクセスを確認
-                Readdat = ChannelSetting.SendChannelSetting(0, 0, 0, "MediaDetect", 1500)
+                Readdat = ChannelSetting.SendChannelSetting(0, 0, 0, "MediaDetect", MainForm.SerialTimeout)
                 ' A MediaDetect reply containing "Err" ends the write with a message and returns 0.
                 If Readdat.Contains("Err") Then
                     MessageBox.Show("Can't find storage!", MainForm.DialogTitleStr, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
