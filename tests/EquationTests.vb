@@ -1,6 +1,6 @@
 Imports E_LOGsetting
 
-' The equations issue's jobs: the Check button and leaving the box, and Read Now with equations.
+' Equations: the Check button and leaving the box, and Read Now with equations.
 Public Class EquationTests
     Private Shared Sub ShowEquations(ByVal p As Program)
         p.Ui(Sub()

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 Imports E_LOGsetting
 
-' The setting-file and data-file issue's jobs, on files in a folder of the test's own.
+' Setting files and data files, on files in a folder of the test's own.
 Public Class FileTests
     Private Shared ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "elog-files")).FullName
     Private Shared ReadOnly ShiftJis As Encoding = Encoding.GetEncoding("shift_jis")

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports E_LOGsetting
 
-' The firmware issue's job: Other > UpdateFirmware writes a HEX file into the logger through its
+' Firmware: Other > UpdateFirmware writes a HEX file into the logger through its
 ' bootloader. The dialog's work files go to the current folder, named as folder & ".\" & name,
 ' which MONO_IOMAP and a "<folder>." link make the folder itself, as the start command does.
 Public Class FirmwareTests

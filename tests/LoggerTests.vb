@@ -1,6 +1,6 @@
 Imports E_LOGsetting
 
-' The logger issue's jobs, each from the program's start against the logger stand-in.
+' The logger's jobs, each from the program's start against the logger stand-in.
 Public Class LoggerTests
     <Fact>
     Public Sub ConnectShowsSerialAndVersionAndDisconnectClosesThePort()

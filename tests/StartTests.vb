@@ -1,6 +1,6 @@
 Imports E_LOGsetting
 
-' The build/start issue's jobs, each from the program's own start.
+' The start and the main window's jobs, each from the program's own start.
 Public Class StartTests
     <Fact>
     Public Sub MainWindowOpensWithItsTabsStatusAndClock()
