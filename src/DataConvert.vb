@@ -57,9 +57,9 @@ Public Class DataConvert
             Dim analogsensorcount As Integer = 0
             Dim fieldtext As String = ""
             Dim headerline As String = ""
-            Dim pcbtempstring As String = CStr(0)
-            Dim previousfield As String = CStr(0)
-            Dim outputfilebuffer As String = CStr(0)
+            Dim pcbtempstring As String = "0"
+            Dim previousfield As String = "0"
+            Dim outputfilebuffer As String = "0"
             Dim valuecontainer4byte(3), valuecontainer8byte(7) As Byte
             Dim numbercontainerzero As UInt32 = 0
             Dim numbercontainersecond As UInt32 = 0
@@ -774,7 +774,7 @@ Public Class DataConvert
                                                     Next
                                                     ' PCB Temp ADC Value
                                                     rawvalue = System.BitConverter.ToInt32(valuecontainer4byte, 0)
-                                                    ADCDataconvert = Double.Parse(CStr(rawvalue)) * 5000 / 8388608.0
+                                                    ADCDataconvert = CDbl(rawvalue) * 5000 / 8388608.0
                                                     pcbtempsumvalue = ADCDataconvert / 10 + pcbtempoffset
                                                     pcbtempdouble = pcbtempsumvalue
                                                     outputfilebuffer = outputfilebuffer + Math.Round(pcbtempsumvalue, 3).ToString("0.00") + ","
@@ -788,7 +788,7 @@ Public Class DataConvert
                                                         valuecontainer4byte(ADCCount) = buf(i + ADCCount)
                                                     Next
                                                     rawvalue = System.BitConverter.ToInt32(valuecontainer4byte, 0)
-                                                    ADCDataconvert = Double.Parse(CStr(rawvalue)) * 5000 / 8388608.0 * 61 / 10 / 1000 + 0.3
+                                                    ADCDataconvert = CDbl(rawvalue) * 5000 / 8388608.0 * 61 / 10 / 1000 + 0.3
                                                     outputfilebuffer = outputfilebuffer + Math.Round(ADCDataconvert, 3).ToString("0.00") + ","
                                                     datcount = datcount + 1
                                                     i = i + 5
@@ -803,7 +803,7 @@ Public Class DataConvert
                                                         Next
                                                         rawvalue = System.BitConverter.ToInt32(valuecontainer4byte, 0)
                                                         'ADC value * Input Range / 2^23
-                                                        ADCDataconvert = Double.Parse(CStr(rawvalue)) * InputRangeMax(inputrangelist(datcount - auexmode)) / 8388608.0
+                                                        ADCDataconvert = CDbl(rawvalue) * InputRangeMax(inputrangelist(datcount - auexmode)) / 8388608.0
                                                         LoggedMesuredVoltage(ADCCount) = ADCDataconvert
                                                         If sensortypelist(datcount - auexmode) = 0 Then
                                                             ' Small input ranges are written with four decimals
@@ -930,7 +930,7 @@ Public Class DataConvert
                                                     positionflag = True
                                                     If My.Forms.MainForm.UseCalculationFormulaCheckBox.Checked = True Then
                                                         Dim calcstring As String
-                                                        calcstring = CStr(1)
+                                                        calcstring = "1"
                                                         For calcfirst As Integer = 1 To calccount
                                                             calcstring = calcequationlist(calcfirst)
                                                             For calcsecond As Integer = 0 To analogsensorcount - 1

@@ -75,7 +75,7 @@ Public Class FirmwareUpdateDialog
                         MainForm.USBSerialPort.WriteTimeout = MainForm.SerialTimeout
                         Thread.Sleep(100)                                               'Wait 0.1sec
                     End If
-                    ChannelSetting.SetChannelSetting(0, 0, 0, "MCURESET", CStr(1500UI))
+                    ChannelSetting.SetChannelSetting(0, 0, 0, "MCURESET", CStr(MainForm.SerialTimeout))
                     Thread.Sleep(500)
                     If MainForm.USBSerialPort.IsOpen Then MainForm.USBSerialPort.Close()
                     ' -1 forces OpenPIC below.
@@ -171,7 +171,7 @@ Public Class FirmwareUpdateDialog
                 Address = PicBootS.ProgMemAddrH
                 ' The top 1024 addresses below ProgMemAddrH, one erase block, are left out of the
                 ' erase. The write progress bar uses the same limit.
-                Address = Address - CLng(1024)
+                Address = Address - 1024
                 RetStat = EraseRangeDevMem(PicBootS.ProgMemAddrL, Address)
                 Select Case RetStat
                     Case -100
@@ -274,7 +274,7 @@ Public Class FirmwareUpdateDialog
         ' port name with no number after its first three characters, such as /dev/ttyACM0, gives 0.
         Offset = Val(MainForm.USBSerialPort.PortName.Substring(3))
         If Offset > 9 Then
-            PicBootS.CommPort = CStr("\\.\" & MainForm.USBSerialPort.PortName)
+            PicBootS.CommPort = "\\.\" & MainForm.USBSerialPort.PortName
         Else
             PicBootS.CommPort = MainForm.USBSerialPort.PortName
         End If
@@ -731,8 +731,8 @@ errorgoto:
         TmpAddr = AddrL
 
         FirmwareUpdateProgresseBar.Minimum = 0
-        FirmwareUpdateProgresseBar.Maximum = AddrH + CLng(1)
-        Do While TmpAddr < AddrH + CLng(1)
+        FirmwareUpdateProgresseBar.Maximum = AddrH + 1
+        Do While TmpAddr < AddrH + 1
             System.Windows.Forms.Application.DoEvents()
             If AbortFlag = 0 Then
                 EraseRangeDevMem = -100
@@ -740,7 +740,7 @@ errorgoto:
             End If
             ' With the values set in StartButton_Click: (&H153FF - 0 + 1) * 2 / 2048 = 85 blocks,
             ' so one ErasePIC call covers the range. A Byte holds at most 255 blocks per call.
-            TotalBlocks = (((AddrH - AddrL) + CLng(1)) * PicBootS.DevBytesPerAddr) / PicBootS.DeviceErsBlock
+            TotalBlocks = (((AddrH - AddrL) + 1) * PicBootS.DevBytesPerAddr) / PicBootS.DeviceErsBlock
             If TotalBlocks > LOWER_BYTE_MASK Then
                 TotalBlocks = LOWER_BYTE_MASK
             End If
@@ -1016,7 +1016,7 @@ errorgoto:
                 ' Command 6 reads are not compared; Cnt steps one byte at a time.
                 Cnt = Cnt + 1
             End If
-            Address = Address + CLng(2)
+            Address = Address + 2
         Loop
         ErrorLog.Close()
         If VerifyFlag = False Then

@@ -24,7 +24,7 @@ Partial Public Class MainForm
         Dim LocationHspace As Integer = 10
         Dim LocationVspace As Integer = 0
         ' Row pitch in pixels, used for every stacked row.
-        Dim LocationVstep As Integer = (25)
+        Dim LocationVstep As Integer = 25
         Dim LabelPositionX As Integer = 10
         Dim CbxPositionX As Integer = 5    'MUXchのスタート位置
         Dim LocationY As Integer = 25

@@ -243,7 +243,7 @@ Partial Public Class MainForm
         ' Interval index 0 ignores the sensing time and divides capacity by 60 and then 24. For
         ' example, 2400 gives 40.0 and then 1.7, rounded to one decimal like the other branch.
         If ADCIntervalComboBox.SelectedIndex = 0 Then
-            使用年数 = Double.Parse(BatterrCapacityInputNumericUpDown.Value) / (60.0) '/ mAh --> mAm
+            使用年数 = Double.Parse(BatterrCapacityInputNumericUpDown.Value) / 60.0 '/ mAh --> mAm
             BatterrLifeMaskedTextBox.Text = (使用年数 / 24.0).ToString("0.0")
 
         Else
@@ -253,7 +253,7 @@ Partial Public Class MainForm
             ' 2400 / 0.0756 / 144 ≈ 220.6. The span entry must parse as a number. A zero span
             ' makes the last divisor infinite and the result 0.
             LifeDays = ((onetimeSensingTime / 60 / 60) * 80)
-            使用年数 = Double.Parse(BatterrCapacityInputNumericUpDown.Value) / LifeDays / ((60.0) * 60.0 * 24.0 / Double.Parse(MeasureMentSpanSecArray(ADCIntervalComboBox.SelectedIndex)))
+            使用年数 = Double.Parse(BatterrCapacityInputNumericUpDown.Value) / LifeDays / (60.0 * 60.0 * 24.0 / Double.Parse(MeasureMentSpanSecArray(ADCIntervalComboBox.SelectedIndex)))
             BatterrLifeMaskedTextBox.Text = 使用年数.ToString("0.0")
         End If
 
@@ -465,11 +465,11 @@ Partial Public Class MainForm
                 ' message. Unlike the temperature calibration read, this keeps the port open.
                 retStr = ChannelSetting.SendChannelSetting(0, 0, 0, "DPCALDAT " & PreheatVolNum.ToString, SerialTimeout)
                 If PreheatVolNum = 0 Then
-                    PreheatVol2_5VNumericUpDown.Value = CInt(Integer.Parse(retStr))
+                    PreheatVol2_5VNumericUpDown.Value = Integer.Parse(retStr)
                 ElseIf PreheatVolNum = 1 Then
-                    PreheatVol5VNumericUpDown.Value = CInt(Integer.Parse(retStr))
+                    PreheatVol5VNumericUpDown.Value = Integer.Parse(retStr)
                 ElseIf PreheatVolNum = 2 Then
-                    PreheatVol12VNumericUpDown.Value = CInt(Integer.Parse(retStr))
+                    PreheatVol12VNumericUpDown.Value = Integer.Parse(retStr)
                 End If
 
             End If

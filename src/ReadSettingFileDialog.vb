@@ -214,7 +214,7 @@ Friend Class ReadSettingFileDialog
                                 buffint4 = Integer.Parse(recvstring)
                                 ' The conversion uses the method just read and buffered above.
                                 buffint4 = ChannelSetting.ConvertVolRangeIndex(ADCMesurementMethodBuff(ChannelNo, subChannel, subsubChannel), buffint4, "Send")
-                                ADCInputRangeBuff(ChannelNo, subChannel, subsubChannel) = Integer.Parse(CStr(buffint4))
+                                ADCInputRangeBuff(ChannelNo, subChannel, subsubChannel) = buffint4
                             End If
 
                             'Sensor Type 

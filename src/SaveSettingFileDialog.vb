@@ -630,7 +630,7 @@ Class SaveSettingFileDialog
         Next i
 
         ' This is the total time slept in ms. For example, an argument of 20 gives 2000.
-        e.Result = CInt(mSecIntarval * 100)
+        e.Result = mSecIntarval * 100
 
     End Sub
  
