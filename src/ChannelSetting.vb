@@ -85,7 +85,6 @@ Public Class ChannelSetting
             If MainForm.USBSerialPort.IsOpen Then
                 MainForm.USBSerialPort.DiscardInBuffer()
                 MainForm.USBSerialPort.DiscardOutBuffer()
-                Dim tempstr As String
                 retstr = ""
                 MainForm.USBSerialPort.DiscardInBuffer()
                 MainForm.USBSerialPort.DiscardOutBuffer()
@@ -106,8 +105,7 @@ Public Class ChannelSetting
                 Threading.Thread.Sleep(20)
                 If retstr.Contains(cmd) Then
                     ' read back value
-                    tempstr = MainForm.USBSerialPort.ReadLine()
-                    result = tempstr
+                    result = MainForm.USBSerialPort.ReadLine()
                 Else
                     result = "Err"
                 End If

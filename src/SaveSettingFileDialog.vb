@@ -470,11 +470,9 @@ Class SaveSettingFileDialog
     Friend Function WriteSettingFile()
         'メニュー2-1
         Dim SfdDialog As New SaveFileDialog()
-        Dim FilenameMomory As String
         Dim i, j, k As Integer
 
-        FilenameMomory = Path.GetFileNameWithoutExtension(MainForm.SettingFileNameTextBox.Text)
-        SfdDialog.FileName = FilenameMomory
+        SfdDialog.FileName = Path.GetFileNameWithoutExtension(MainForm.SettingFileNameTextBox.Text)
         SfdDialog.InitialDirectory = Application.StartupPath
         SfdDialog.Filter = "E-LOGSettingFile(*.esf)|*.esf|すべてのファイル(*.*)|*.*"
         SfdDialog.FilterIndex = 1
