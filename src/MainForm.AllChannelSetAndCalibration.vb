@@ -585,7 +585,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Sends the room temperature and shows the returned reference voltage in mV.
     ''' </summary>
-    Private Sub Set0DegInterceptButton_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TempCalWriteButton.Click
+    Private Sub TempCalWriteButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TempCalWriteButton.Click
 
         Try
 

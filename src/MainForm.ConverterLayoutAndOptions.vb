@@ -540,7 +540,7 @@ Partial Public Class MainForm
     ''' This handler runs on Leave, so the interval is recomputed when focus leaves the box, not on
     ''' each value change.
     ''' </summary>
-    Private Sub COMDatastringslengthNumericUpDown_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COM1DatastringslengthNumericUpDown.Leave, COM2DatastringslengthNumericUpDown.Leave
+    Private Sub COMDatastringslengthNumericUpDown_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COM1DatastringslengthNumericUpDown.Leave, COM2DatastringslengthNumericUpDown.Leave
         Chk_pastsetting(1, 0)
         MesurementTime = Chk_IntervalTime()
     End Sub
@@ -552,12 +552,12 @@ Partial Public Class MainForm
     ''' <summary>
     ''' This also runs on Leave, so a changed value takes effect only once focus moves away.
     ''' </summary>
-    Private Sub COM1TransmissionIntervalNumericUpDown_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COM2TransmissionIntervalNumericUpDown.Leave, COM1TransmissionIntervalNumericUpDown.Leave
+    Private Sub COMTransmissionIntervalNumericUpDown_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COM2TransmissionIntervalNumericUpDown.Leave, COM1TransmissionIntervalNumericUpDown.Leave
         Chk_pastsetting(1, 0)
         MesurementTime = Chk_IntervalTime()
     End Sub
 
-    Private Sub COM1_12VPreheatTimeComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COM_12VPreheatTimeComboBox.SelectedIndexChanged
+    Private Sub COM_12VPreheatTimeComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COM_12VPreheatTimeComboBox.SelectedIndexChanged
         Chk_pastsetting(1, 0)
         MesurementTime = Chk_IntervalTime()
     End Sub

@@ -55,7 +55,7 @@ Partial Public Class MainForm
         InitializeComponent()
     End Sub
 
-    Private Sub Form1__Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.ResizeRedraw = True
 
 
@@ -577,7 +577,7 @@ Partial Public Class MainForm
     ''' Handles MyBase.Closing, so every close path, including the Close menu item, asks first.
     ''' Button2 (Cancel) is the default, so Enter keeps the form open.
     ''' </summary>
-    Private Sub CloseFromButton_Click(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub MainForm_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Dim mResult As DialogResult
         mResult = MessageBox.Show("Close Aplication?", DialogTitleStr, MessageBoxButtons.OKCancel, MessageBoxIcon.Information, _
                        MessageBoxDefaultButton.Button2)
