@@ -8,7 +8,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub ADCSensorTypeComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         
-        Static Sctb(index_max_num, subindex_max_num, extindex_max_num) As Integer
+        Static LastSensorType(index_max_num, subindex_max_num, extindex_max_num) As Integer
         
         Chk_pastsetting(1, 0)
         Dim temptag As String = sender.tag
@@ -183,7 +183,7 @@ Partial Public Class MainForm
             End If
         End If
 
-        Sctb(tempindex, tempsubindex, tempextindex) = CType(sender, ComboBox).SelectedIndex
+        LastSensorType(tempindex, tempsubindex, tempextindex) = CType(sender, ComboBox).SelectedIndex
     End Sub
 
     ''' <summary>

@@ -208,7 +208,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub BatterrLifeCalcButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BatterrLifeCalcButton.Click
-        Dim LifeDays As Double
+        Dim mAhPerMeasurement As Double
         Dim onetimeSensingTime As Double = 0
         Dim 使用年数 As Double = 0
         Dim ch_num As Double = 0
@@ -229,12 +229,12 @@ Partial Public Class MainForm
         '-------------------------------------
         '   ---  Sevsor 通信 測定時間  ------------
         '-------------------------------------
-        onetimeSensingTime = TotalPreheatTime + (ch_num * (0.1)) + 1
+        onetimeSensingTime = TotalPreheatTime + (ch_num * 0.1) + 1
 
         ' With preheat 2 and four active channels, the base time is 2 + 0.4 + 1 = 3.4. Each
         ' zero-cross channel adds 1. Each COM port in use adds the preheat combo index, and both
         ' ports read the same combo box. With no active channel and zero preheat the time is still
-        ' 1, so LifeDays below is never zero from this term.
+        ' 1, so mAhPerMeasurement below is never zero from this term.
         If ZeroCrossCh1CheckBox.Checked Then onetimeSensingTime = onetimeSensingTime + 1
         If ZeroCrossCh2CheckBox.Checked Then onetimeSensingTime = onetimeSensingTime + 1
         If UseCom1CheckBox.Checked Then onetimeSensingTime = onetimeSensingTime + COM_12VPreheatTimeComboBox.SelectedIndex
@@ -252,8 +252,8 @@ Partial Public Class MainForm
             ' span of 600 gives 86400 / 600 = 144 measurements a day, so a capacity of 2400 gives
             ' 2400 / 0.0756 / 144 ≈ 220.6. The span entry must parse as a number. A zero span
             ' makes the last divisor infinite and the result 0.
-            LifeDays = ((onetimeSensingTime / 60 / 60) * 80)
-            使用年数 = Double.Parse(BatterrCapacityInputNumericUpDown.Value) / LifeDays / (60.0 * 60.0 * 24.0 / Double.Parse(MeasureMentSpanSecArray(ADCIntervalComboBox.SelectedIndex)))
+            mAhPerMeasurement = ((onetimeSensingTime / 60 / 60) * 80)
+            使用年数 = Double.Parse(BatterrCapacityInputNumericUpDown.Value) / mAhPerMeasurement / (60.0 * 60.0 * 24.0 / Double.Parse(MeasureMentSpanSecArray(ADCIntervalComboBox.SelectedIndex)))
             BatterrLifeMaskedTextBox.Text = 使用年数.ToString("0.0")
         End If
 
