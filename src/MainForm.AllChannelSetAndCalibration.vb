@@ -156,6 +156,35 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
+    ''' Waits for the logger after a calibration command. The first non-empty read ends the wait,
+    ''' whether or not it holds the ">" prompt; only empty reads repeat, every 10 ms. The progress
+    ''' bar steps meanwhile and wraps at 99. ReadExisting never times out, so the port's read
+    ''' timeout ends the wait.
+    ''' </summary>
+    Private Sub WaitForCalibrationReply()
+        Dim Reply As String = ""
+        Dim CalStart As DateTime = DateTime.Now
+        While Reply = ""
+            If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
+
+            Reply = USBSerialPort.ReadExisting()
+            ' The sleep runs on the UI thread, so the form neither repaints nor takes input meanwhile.
+            Threading.Thread.Sleep(10)
+            If Reply.Contains(">") = True Then
+                MainFormProgressBar.Value = 0
+                Exit While
+            Else
+                MainFormProgressBar.Value += 1
+                ' Wrapping at 99 keeps Value under Maximum; a Value above Maximum throws
+                ' ArgumentOutOfRangeException, which the caller's Catch would show as a timeout.
+                If MainFormProgressBar.Value >= 99 Then
+                    MainFormProgressBar.Value = 0
+                End If
+            End If
+        End While
+    End Sub
+
+    ''' <summary>
     ''' Offset calibration of differential CH1 across all three ranges. Result i goes to
     ''' ADC_DIFF_SYSOffsetMaskedTextBox(i).
     ''' </summary>
@@ -190,36 +219,11 @@ Partial Public Class MainForm
                                 ReturnDataStr = ChannelSetting.SetChannelSetting(1, 0, 0, "SYSOCAL", "")
                                 If ReturnDataStr.Contains("SYSOCAL") = True Then
 
-                                    ReturnDataStr = ""
                                     ' Only this handler sets Maximum; the other calibration loops
                                     ' wrap at 99 against whatever Maximum is already set.
                                     MainFormProgressBar.Value = 0
                                     MainFormProgressBar.Maximum = 100
-                                    ' The loop only tests for an empty read, so the first
-                                    ' non-empty chunk ends the wait whether or not it holds the
-                                    ' ">" prompt. Only empty reads repeat, every 10 ms.
-                                    ' ReadExisting never times out, so the port's read timeout ends the wait.
-                                    Dim CalStart As DateTime = DateTime.Now
-                                    While ReturnDataStr = ""
-                                        If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
-
-                                        ReturnDataStr = USBSerialPort.ReadExisting()
-                                        ' The sleep runs on the UI thread, so the form neither
-                                        ' repaints nor takes input while it waits.
-                                        Threading.Thread.Sleep(10)
-                                        If ReturnDataStr.Contains(">") = True Then
-                                            MainFormProgressBar.Value = 0
-                                            Exit While
-                                        Else
-                                            MainFormProgressBar.Value += 1
-                                            ' Wrapping at 99 keeps Value under Maximum; a Value
-                                            ' above Maximum throws ArgumentOutOfRangeException,
-                                            ' which the Catch would show as a timeout.
-                                            If MainFormProgressBar.Value >= 99 Then
-                                                MainFormProgressBar.Value = 0
-                                            End If
-                                        End If
-                                    End While
+                                    WaitForCalibrationReply()
                                     ReturnDataStr = ChannelSetting.SendChannelSetting(1, 0, 0, "SYSOValue 1 " + volindex_new.ToString(), SerialTimeout)
                                     ' 8388608 is 2^23, so a code of 8388608 equals
                                     ' InputRangeMax(volindex). For example, if that entry were
@@ -294,25 +298,7 @@ Partial Public Class MainForm
                             ReturnDataStr = ChannelSetting.SetChannelSetting(1, 0, 0, "SYSGCAL", "")
                             If ReturnDataStr.Contains("SYSGCAL") = True Then
 
-                                ReturnDataStr = ""
-                                ' Ends on the first non-empty read, with or without ">", like the
-                                ' offset wait.
-                                Dim CalStart As DateTime = DateTime.Now
-                                While ReturnDataStr = ""
-                                    If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
-
-                                    ReturnDataStr = USBSerialPort.ReadExisting()
-                                    Threading.Thread.Sleep(10)
-                                    If ReturnDataStr.Contains(">") = True Then
-                                        MainFormProgressBar.Value = 0
-                                        Exit While
-                                    Else
-                                        MainFormProgressBar.Value += 1
-                                        If MainFormProgressBar.Value >= 99 Then
-                                            MainFormProgressBar.Value = 0
-                                        End If
-                                    End If
-                                End While
+                                WaitForCalibrationReply()
                                 ReturnDataStr = ChannelSetting.SendChannelSetting(1, 0, 0, "SYSGValue 1 " + volindex_new.ToString(), SerialTimeout)
                                 SYS_Offset_code = Double.Parse(ReturnDataStr) * InputRangeMax(volindex) / 8388608
                                 If (rangeindex = 0) Then
@@ -398,24 +384,7 @@ Partial Public Class MainForm
                                 ReturnDataStr = ChannelSetting.SetChannelSetting(1, ODD, 0, "SYSOCAL", "")
                                 If ReturnDataStr.Contains("SYSOCAL") = True Then
 
-                                    ReturnDataStr = ""
-                                    ' Ends on the first non-empty read, with or without ">".
-                                    Dim CalStart As DateTime = DateTime.Now
-                                    While ReturnDataStr = ""
-                                        If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
-
-                                        ReturnDataStr = USBSerialPort.ReadExisting()
-                                        Threading.Thread.Sleep(10)
-                                        If ReturnDataStr.Contains(">") = True Then
-                                            MainFormProgressBar.Value = 0
-                                            Exit While
-                                        Else
-                                            MainFormProgressBar.Value += 1
-                                            If MainFormProgressBar.Value >= 99 Then
-                                                MainFormProgressBar.Value = 0
-                                            End If
-                                        End If
-                                    End While
+                                    WaitForCalibrationReply()
                                     ReturnDataStr = ChannelSetting.SendChannelSetting(1, ODD, 0, "SYSOValue 0 " + volindex_new.ToString(), SerialTimeout)
                                     SYS_Offset_code = Double.Parse(ReturnDataStr) * InputRangeMax(volindex) / 8388608
                                     If (ODD = 0) Then
@@ -499,24 +468,7 @@ Partial Public Class MainForm
                         If ReturnDataStr.Contains("VolRange") = True Then
                             ReturnDataStr = ChannelSetting.SetChannelSetting(1, ODD, 0, "SYSGCAL", "")
                             If ReturnDataStr.Contains("SYSGCAL") = True Then
-                                ReturnDataStr = ""
-                                ' Ends on the first non-empty read, with or without ">".
-                                Dim CalStart As DateTime = DateTime.Now
-                                While ReturnDataStr = ""
-                                    If (DateTime.Now - CalStart).TotalMilliseconds > USBSerialPort.ReadTimeout Then Throw New TimeoutException()
-
-                                    ReturnDataStr = USBSerialPort.ReadExisting()
-                                    Threading.Thread.Sleep(10)
-                                    If ReturnDataStr.Contains(">") = True Then
-                                        MainFormProgressBar.Value = 0
-                                        Exit While
-                                    Else
-                                        MainFormProgressBar.Value += 1
-                                        If MainFormProgressBar.Value >= 99 Then
-                                            MainFormProgressBar.Value = 0
-                                        End If
-                                    End If
-                                End While
+                                WaitForCalibrationReply()
                                 ReturnDataStr = ChannelSetting.SendChannelSetting(1, ODD, 0, "SYSGValue 0 " + volindex_new.ToString(), SerialTimeout)
                                 SYS_Offset_code = Double.Parse(ReturnDataStr) * InputRangeMax(volindex) / 8388608
 
